@@ -5,20 +5,7 @@ using System.Runtime.InteropServices;
 
 using System.Windows.Forms.DataVisualization.Charting;
 using System.Data.SqlClient;
-using static Nexus.Sch;
-using static FC_GUI.Module1;
-using static FC_GUI.Module2;
-using static Nexus.Lib;
-using static Nexus.Globals;
-using static Nexus.xwDeclare;
-using static Nexus.xwEss;
-using static FC_GUI.DGLib;
-using static FC_GUI.ReportInterface;
-using static FC_GUI.FC_GUIModule;
-using static FC_GUI.FC_GUIModule2;
-using static FC_GUI.ReportFIAModule;
-using static FC_GUI.ReportBatchModule;
-using static FC_GUI.ReportCalcProcModule;
+using static Module1;
 
 using System.Xml.Linq;
 
