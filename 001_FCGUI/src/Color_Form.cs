@@ -9,7 +9,7 @@ using System.Runtime.InteropServices;
 /// Holds references to the main window, its controls and the analysis windows so one scheme change
 /// recolours them all.
 /// </summary>
-public class Color_Form :Form
+public partial class Color_Form :Form
 {
 	public int iR = 0; 
 	public int iG = 0;

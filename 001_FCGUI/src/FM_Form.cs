@@ -9,7 +9,7 @@ using System.Data.Odbc;
 /// Form that picks a FireMon database, registration and project and exports its plots. Closing it
 /// only hides it.
 /// </summary>
-public class FM_Form : Form
+public partial class FM_Form : Form
 {
     // fields
   

@@ -1,0 +1,7 @@
+namespace FC_GUI
+{
+    public partial class Form1
+    {
+        private void InitializeComponent() { throw new System.NotImplementedException(); }
+    }
+}
