@@ -105,6 +105,9 @@ namespace FC_GUI
                 // The Other case places the folder at the root of drive C rather than under the
                 // user profile.
                 s_FileN = "C:\\" + this.s_FSFC;
+                // Off Windows there is no drive C: the folder goes under the user's local data.
+                if (Path.DirectorySeparatorChar == '/')
+                    s_FileN = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), this.s_FSFC);
 
             }
             // CSF_Mngr runs only when the folder is new, so an existing folder is reused as it
