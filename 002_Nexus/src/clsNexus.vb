@@ -552,7 +552,7 @@ err_handler:
 
             '--- critical surface ROS and crown fire cessation
             CriticalSurfaceROS = myInitiation / 3.4591 / Low.HPA * 18.2881
-            PhiCessation = CriticalSurfaceROS * 3.281 * High.PackingRatio * High.EQig / (High.ReactionIntensity * High.pfr * (ins.HighInputs.MultiplierROS * IIf(ins.VegType = 2, 3.34, 1))) - 1
+            PhiCessation = CriticalSurfaceROS * 3.281 * High.BulkDensity * High.EQig / (High.ReactionIntensity * High.pfr * (ins.HighInputs.MultiplierROS * IIf(ins.VegType = 2, 3.34, 1))) - 1
             CessationRootPlus = GetWF(1, COScalc, SINcalc, High.SlopeFactor, PhiCessation)
             CessationRootMinus = GetWF(2, COScalc, SINcalc, High.SlopeFactor, PhiCessation)
             OCessation = (u.max(CessationRootPlus, CessationRootMinus, 0) / (High.C * (High.PackingRatio / High.Bopt) ^ -High.E)) ^ (1 / High.B) / (IIf(ins.VegType = 2, 0.4, ins.HighInputs.WindReductionFactor) * 88)

@@ -56,6 +56,16 @@ Public Class NexusTests
         Assert.Equal(0.0, o.TransitionFunction)
     End Sub
 
+    <Fact> Public Sub SurfacingIndexIsTheWindWhereCrownRateFallsToCritical()
+        Dim ins = Stand()
+        ins.CanopyBaseHeight = 60
+        Dim o = Calc(ins)
+        Assert.True(o.SurfacingIndex > o.CrowningIndex)
+        ins.OpenWindSpeed = o.CrownOCessation
+        Dim at = Calc(ins)
+        Assert.Equal(o.CrownCriticalSurfaceROS, at.High.RateOfSpread, 6)
+    End Sub
+
     <Fact> Public Sub N2_LoadFuelModelFile()
         Dim io As New FuelModel_IO
         Assert.True(io.LoadFuelModel("fuelmdl.txt"), io.errStr)
