@@ -12,4 +12,5 @@ run() {  # run <project folder> <test dll name>
     (cd "$out" && xvfb-run -a mono xunit.console.exe "$2")
 }
 
+dotnet build 002_Nexus/example -nologo -v q
 run Nexus.Tests Nexus.Tests.dll
