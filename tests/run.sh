@@ -3,6 +3,7 @@
 set -e
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+export PATH="$PWD/stubs:$PATH"
 # A fresh user folder each run, filled from the program's data files.
 export XDG_DATA_HOME=$(mktemp -d)
 RUNNER=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48
