@@ -18,7 +18,7 @@ public partial class Help_Form : System.Windows.Forms.Form
         // 
         this.richTextBox1.BackColor = System.Drawing.SystemColors.Info;
         this.richTextBox1.Dock = System.Windows.Forms.DockStyle.Fill;
-        this.richTextBox1.Font = new System.Drawing.Font("Courier New", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
+        this.richTextBox1.Font = new System.Drawing.Font("Microsoft Sans Serif", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
         this.richTextBox1.Name = "richTextBox1";
         this.richTextBox1.ReadOnly = true;
         this.richTextBox1.TabIndex = 0;

@@ -780,7 +780,8 @@ namespace FC_GUI
 
             s_FN = s_FN + "\\" + "FuelCalc_User_Guide.pdf";
 
-            Process.Start(s_FN);
+            // Mono starts no document (Win32Exception "Access denied"): there the desktop's opener takes it.
+            if (Path.DirectorySeparatorChar == '/') Process.Start("xdg-open", "\"" + s_FN.Replace("\\", "/") + "\""); else Process.Start(s_FN);
 
 
             int iRet = 1;

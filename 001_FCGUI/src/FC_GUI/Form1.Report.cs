@@ -58,6 +58,7 @@ namespace FC_GUI
         {
             Help_Form Hx = new Help_Form();
             Hx.Text = s_FN;
+            Hx.richTextBox1.Font = new System.Drawing.Font("Courier New", 9.75F);   // columns line up
             Hx.richTextBox1.Text = File.ReadAllText(s_FN);
             Hx.Show();
             return 1;
