@@ -332,7 +332,11 @@ namespace FC_GUI
                 s_PltErr = "File not found: " + s_FN;
                 return 0;
             }
+            // The plot list goes first, so restoring _cmPlots loads no plot over the inputs.
             _cmPlots.Items.Clear();
+            dt_Plots = new DataTable();
+            l_PltTrees = new List<String[]>();
+            pltdata.Put_Plots(dt_Plots, "");
             Dictionary<String, String> d = Prj_Read(s_FN);
             _txPrjFilNam.Text = s_FN;
             String s_Plt, s_Typ, s_Id;
