@@ -480,11 +480,13 @@ namespace FC_GUI
 			// standardToolStripMenuItem
 			this.standardToolStripMenuItem.Name = "standardToolStripMenuItem";
 			this.standardToolStripMenuItem.Text = "Plot data";
-			this.standardToolStripMenuItem.Click += new EventHandler(this.plotDataToolStripMenuItem_Click); // plot data window (no plotData item is declared)
+			// no plotData item is declared: this item opens the plot data window
+			this.standardToolStripMenuItem.Click += new EventHandler(this.plotDataToolStripMenuItem_Click);
 			// treeToolStripMenuItem
 			this.treeToolStripMenuItem.Name = "treeToolStripMenuItem";
 			this.treeToolStripMenuItem.Text = "Stand and tree report";
-			this.treeToolStripMenuItem.Click += new EventHandler(this.emissionToolStripMenuItem_Click); // the report stream (no emission item of this name is declared)
+			// no emissionToolStripMenuItem is declared: its report (Rep_Stream) goes here
+			this.treeToolStripMenuItem.Click += new EventHandler(this.emissionToolStripMenuItem_Click);
 			// emissionReportToolStripMenuItem
 			this.emissionReportToolStripMenuItem.Name = "emissionReportToolStripMenuItem";
 			this.emissionReportToolStripMenuItem.Text = "Emissions report";
@@ -500,7 +502,8 @@ namespace FC_GUI
 			// plotReportToolStripMenuItem
 			this.plotReportToolStripMenuItem.Name = "plotReportToolStripMenuItem";
 			this.plotReportToolStripMenuItem.Text = "Strata window";
-			this.plotReportToolStripMenuItem.Click += new EventHandler(this.strataFormToolStripMenuItem_Click); // strata window (no strataForm item is declared)
+			// no strataForm item is declared: this item opens the strata window
+			this.plotReportToolStripMenuItem.Click += new EventHandler(this.strataFormToolStripMenuItem_Click);
 			// batchToolStripMenuItem
 			this.batchToolStripMenuItem.Name = "batchToolStripMenuItem";
 			this.batchToolStripMenuItem.Text = "Batch...";
@@ -628,6 +631,7 @@ namespace FC_GUI
 			this.label3.Location = new Point(105, 82);
 			this.label3.Name = "label3";
 			this.label3.Text = "Pre";
+			this.label3.Click += new EventHandler(this.label3_Click);
 			// label4
 			this.label4.AutoSize = true;
 			this.label4.Location = new Point(170, 82);
@@ -1426,9 +1430,9 @@ namespace FC_GUI
 			this._txThinCriVal.Name = "_txThinCriVal";
 			this._txThinCriVal.Size = new Size(45, 20);
 			this._txThinCriVal.Text = "0.012";
+			// no exceeding-stem-density input is declared: its help goes to the thinning criterion box
 			this._txThinCriVal.MouseHover += new EventHandler(this._txExcSteDenInput_MouseHover);
 			this._txThinCriVal.MouseLeave += new EventHandler(this._txExcSteDenInput_MouseLeave);
-			// no exceeding-stem-density box is declared: its help goes to the thinning criterion (density) box
 			// _lbThinCutEff
 			this._lbThinCutEff.AutoSize = true;
 			this._lbThinCutEff.Location = new Point(175, 47);
@@ -1599,10 +1603,10 @@ namespace FC_GUI
 			this._txPile_Slash.Name = "_txPile_Slash";
 			this._txPile_Slash.ReadOnly = true;
 			this._txPile_Slash.Size = new Size(45, 20);
+			// no _txPiledSlash is declared: the piled ground fuels box takes its handlers
 			this._txPile_Slash.TextChanged += new EventHandler(this._txPiledSlash_TextChanged);
 			this._txPile_Slash.MouseHover += new EventHandler(this._txPiledSlash_MouseHover);
 			this._txPile_Slash.MouseLeave += new EventHandler(this._txPiledSlash_MouseLeave);
-			// _txPiledSlash_* handlers: the piled-slash box is _txPile_Slash
 			// label21
 			this.label21.AutoSize = true;
 			this.label21.Location = new Point(8, 121);
@@ -1693,8 +1697,8 @@ namespace FC_GUI
 			this.button1.Size = new Size(82, 23);
 			this.button1.Text = "Options...";
 			this.button1.UseVisualStyleBackColor = true;
+			// no _btGetPlots is declared: button1 opens the options window
 			this.button1.Click += new EventHandler(this._btGetPlots_Click);
-			// _btGetPlots_Click (opens the options window) goes to button1
 			// groupBox2
 			this.groupBox2.Controls.Add(this.label9);
 			this.groupBox2.Controls.Add(this._cbTreatment);
@@ -2265,27 +2269,27 @@ namespace FC_GUI
 			// DBH
 			this.DBH.HeaderText = "DBH (in)";
 			this.DBH.Name = "DBH";
-			this.DBH.Width = 50;
+			this.DBH.Width = 55;
 			// Height
-			this.Height.HeaderText = "Height (ft)";
+			this.Height.HeaderText = "Ht (ft)";
 			this.Height.Name = "Height";
-			this.Height.Width = 55;
+			this.Height.Width = 50;
 			// CrownHeight
-			this.CrownHeight.HeaderText = "Crown base (ft)";
+			this.CrownHeight.HeaderText = "CBH (ft)";
 			this.CrownHeight.Name = "CrownHeight";
-			this.CrownHeight.Width = 60;
+			this.CrownHeight.Width = 55;
 			// CrownClass
-			this.CrownClass.HeaderText = "Crown class";
+			this.CrownClass.HeaderText = "Crown cl.";
 			this.CrownClass.Name = "CrownClass";
-			this.CrownClass.Width = 50;
+			this.CrownClass.Width = 60;
 			// Class
 			this.Class.HeaderText = "Status";
 			this.Class.Name = "Class";
-			this.Class.Width = 45;
+			this.Class.Width = 50;
 			// Snag
 			this.Snag.HeaderText = "Snag";
 			this.Snag.Name = "Snag";
-			this.Snag.Width = 40;
+			this.Snag.Width = 45;
 			// TPA
 			this.TPA.HeaderText = "TPA";
 			this.TPA.Name = "TPA";
@@ -2295,15 +2299,15 @@ namespace FC_GUI
 			this.Retention.Name = "Retention";
 			this.Retention.Width = 60;
 			// NumThined
-			this.NumThined.HeaderText = "Thinned (TPA)";
+			this.NumThined.HeaderText = "Thinned";
 			this.NumThined.Name = "NumThined";
 			this.NumThined.ReadOnly = true;
-			this.NumThined.Width = 60;
+			this.NumThined.Width = 55;
 			// Killed
-			this.Killed.HeaderText = "Killed (TPA)";
+			this.Killed.HeaderText = "Killed";
 			this.Killed.Name = "Killed";
 			this.Killed.ReadOnly = true;
-			this.Killed.Width = 60;
+			this.Killed.Width = 50;
 			// openFileDialog1
 			this.openFileDialog1.Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*";
 			// _fdb_SaveProject
