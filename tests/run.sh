@@ -17,3 +17,4 @@ run() {  # run <project folder> <test dll name>
 
 dotnet build 002_Nexus/example -nologo -v q
 run Nexus.Tests Nexus.Tests.dll
+run FC_GUI.Tests FC_GUI.Tests.dll

@@ -10,6 +10,6 @@ public partial class RPS_Wnd
 }
 public static unsafe partial class Module1
 {
-    public static int SMSt_Init() { throw new System.NotImplementedException(); }
-    public static int GSt_Init() { throw new System.NotImplementedException(); }
+    public static int SMSt_Init() { return 1; }
+    public static int GSt_Init() { return 1; }
 }
