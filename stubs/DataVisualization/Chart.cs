@@ -40,6 +40,8 @@ namespace System.Windows.Forms.DataVisualization.Charting
         public ChartColorPalette Palette { get; set; } = ChartColorPalette.BrightPastel;
         public Color[] PaletteCustomColors { get; set; } = new Color[0];
         public Color BorderlineColor { get; set; } = Color.White;
+        // The framework's older name for BorderlineColor.
+        public Color BorderColor { get { return BorderlineColor; } set { BorderlineColor = value; Invalidate(); } }
         public ChartDashStyle BorderlineDashStyle { get; set; }
         public int BorderlineWidth { get; set; } = 1;
         public GradientStyle BackGradientStyle { get; set; }
@@ -105,6 +107,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         {
             g.SmoothingMode = SmoothingMode.AntiAlias;
             RectangleF rest = RectangleF.Inflate(r, -4, -4);
+            List<Action> onTop = new List<Action>();  // titles and legends take their room first and are drawn over the areas
             foreach (Title t in Titles)
             {
                 if (string.IsNullOrEmpty(t.Text)) continue;
@@ -112,7 +115,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
                 float h = g.MeasureString(t.Text, f).Height;
                 RectangleF tr = t.Position.Auto ? new RectangleF(rest.X, rest.Y, rest.Width, h) : Part(r, t.Position, h);
                 if (t.Position.Auto) { rest.Y += h; rest.Height -= h; }
-                g.DrawString(t.Text, f, Brushes.Black, tr, Align(StringAlignment.Center));
+                onTop.Add(() => g.DrawString(t.Text, f, Brushes.Black, tr, Align(StringAlignment.Center)));
             }
             foreach (Legend lg in Legends)
             {
@@ -124,14 +127,17 @@ namespace System.Windows.Forms.DataVisualization.Charting
                 if (!lg.Position.Auto) lr = Part(r, lg.Position, h);
                 else if (row) { lr = new RectangleF(rest.X, rest.Bottom - h, rest.Width, h); rest.Height -= h; }
                 else { lr = new RectangleF(rest.Right - w, rest.Y, w, rest.Height); rest.Width -= w; }
-                float x = lr.X, y = lr.Y;
-                if (row) x += Math.Max(0, (lr.Width - items.Sum(i => g.MeasureString(i.Key, Font).Width + 22)) / 2);
-                foreach (KeyValuePair<string, Color> i in items)
+                onTop.Add(() =>
                 {
-                    using (Brush b = new SolidBrush(i.Value)) g.FillRectangle(b, x, y + 3, 12, h - 7);
-                    g.DrawString(i.Key, Font, Brushes.Black, x + 14, y);
-                    if (row) x += g.MeasureString(i.Key, Font).Width + 22; else y += h;
-                }
+                    float x = lr.X, y = row ? lr.Y + Math.Max(0, (lr.Height - h) / 2) : lr.Y;
+                    if (row) x += Math.Max(0, (lr.Width - items.Sum(i => g.MeasureString(i.Key, Font).Width + 22)) / 2);
+                    foreach (KeyValuePair<string, Color> i in items)
+                    {
+                        using (Brush b = new SolidBrush(i.Value)) g.FillRectangle(b, x, y + 3, 12, h - 7);
+                        g.DrawString(i.Key, Font, Brushes.Black, x + 14, y);
+                        if (row) x += g.MeasureString(i.Key, Font).Width + 22; else y += h;
+                    }
+                });
             }
             // Areas left to the framework's layout share the rest in a grid, as many columns as the square root allows.
             List<ChartArea> auto = ChartAreas.Where(a => a.Position.Auto).ToList();
@@ -142,6 +148,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
                 DrawArea(g, a, k < 0 ? Part(r, a.Position, 0) : new RectangleF(rest.X + k % cols * rest.Width / cols,
                     rest.Y + k / cols * rest.Height / rows, rest.Width / cols, rest.Height / rows));
             }
+            onTop.ForEach(draw => draw());
             if (BorderlineDashStyle != ChartDashStyle.NotSet)
                 using (Pen p = new Pen(BorderlineColor, BorderlineWidth)) g.DrawRectangle(p, r.X, r.Y, r.Width - 1, r.Height - 1);
         }
