@@ -19,6 +19,7 @@ public unsafe struct FcTree
     public float f_NumThinned;   // TPA removed by the thinning
     public float f_Killed;       // TPA killed by the broadcast burn
     public int i_EqRow;          // row in the equation table, -1 none
+    public float f_CrownBasePost; // ft, after pruning
 }
 
 /// <summary>
@@ -84,80 +85,109 @@ public static unsafe partial class Module1
     public const int iL_Litter = 0, iL_1Hr = 1, iL_10Hr = 2, iL_100Hr = 3, iL_Snd1 = 4, iL_Rot1 = 9,
         iL_Duff = 14, iL_Grass = 15, iL_Shrub = 16, iL_Lichen = 17, iL_Moss = 18, N_LOAD = 19;
 
-    public static void FuelCalc_Release(FuelCalc* FC) { }
-    public static float czj(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czm(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czn(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czo(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czs(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czt(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czw(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czx(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float czy(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dac(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dad(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dae(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float daf(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dag(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dah(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dai(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dan(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dao(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dap(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float daq(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dar(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float das(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dat(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dau(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dav(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float daw(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dax(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float day(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float daz(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dba(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbb(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbc(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbd(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbe(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbf(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbg(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbh(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbi(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbj(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbk(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbl(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbm(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbn(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbo(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbp(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbq(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbr(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbs(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbt(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbu(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbv(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbw(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbx(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dby(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dbz(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dca(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcb(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcc(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcd(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dce(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcf(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcg(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dch(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dci(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcj(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dck(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcl(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcm(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcn(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dco(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcp(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcq(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static float dcr(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public static void TimberGraphs(System.Windows.Forms.DataVisualization.Charting.Chart ch, System.Windows.Forms.TextBox tx, string s_Series, float f_Left, float f_Removed) { throw new System.NotImplementedException(); }
-    public static void _SetEvent(int i) { throw new System.NotImplementedException(); }
+    /// <summary>
+    /// A new zero-filled block with the CBH threshold set; freed by cwn(FC, 1u).
+    /// </summary>
+    public static FuelCalc* FuelCalc_New()
+    {
+        FuelCalc* FC = (FuelCalc*)@new((uint)sizeof(FuelCalc));
+        FC->f_CBHThreshold = 0.012f;
+        return FC;
+    }
+
+    public static void FuelCalc_Release(FuelCalc* FC)
+    {
+        if (FC == null) return;
+        delete(FC->a_Tree);
+        FC->a_Tree = null;
+        FC->iN_Tree = 0;
+    }
+    public static float czj(FuelCalc* FC) { return FC->fr_CBD[0]; }
+    public static float czm(FuelCalc* FC) { return FC->fr_CanFuel[0]; }
+    public static float czn(FuelCalc* FC) { return FC->fr_Density[0]; }
+    public static float czo(FuelCalc* FC) { return FC->fr_BA[0]; }
+    public static float czs(FuelCalc* FC) { return FC->fr_Cover[0]; }
+    public static float czt(FuelCalc* FC) { return FC->fr_CBD[1]; }
+    public static float czw(FuelCalc* FC) { return FC->fr_CanFuel[1]; }
+    public static float czx(FuelCalc* FC) { return FC->fr_Density[1]; }
+    public static float czy(FuelCalc* FC) { return FC->fr_BA[1]; }
+    public static float dac(FuelCalc* FC) { return FC->fr_CubicFt[0]; }
+    public static float dad(FuelCalc* FC) { return FC->fr_BoardFt[0]; }
+    public static float dae(FuelCalc* FC) { return FC->fr_Merch[0]; }
+    public static float daf(FuelCalc* FC) { return FC->fr_Cover[1]; }
+    public static float dag(FuelCalc* FC) { return FC->fr_CubicFt[1]; }
+    public static float dah(FuelCalc* FC) { return FC->fr_BoardFt[1]; }
+    public static float dai(FuelCalc* FC) { return FC->fr_Merch[1]; }
+    public static float dan(FuelCalc* FC) { return FC->fr_ExcStemDen[0]; }
+    public static float dao(FuelCalc* FC) { return FC->fr_ExcStemDen[1]; }
+    public static float dap(FuelCalc* FC) { return FC->fr_PrunSlash[0]; }
+    public static float daq(FuelCalc* FC) { return FC->fr_PrunSlash[1]; }
+    public static float dar(FuelCalc* FC) { return FC->fr_PrunSlash[2]; }
+    public static float das(FuelCalc* FC) { return FC->fr_PrunSlash[3]; }
+    public static float dat(FuelCalc* FC) { return FC->fr_ThinSlash[0]; }
+    public static float dau(FuelCalc* FC) { return FC->fr_ThinSlash[1]; }
+    public static float dav(FuelCalc* FC) { return FC->fr_ThinSlash[2]; }
+    public static float daw(FuelCalc* FC) { return FC->fr_ThinSlash[3]; }
+    public static float dax(FuelCalc* FC) { return FC->fr_ThinSlash[4]; }
+    public static float day(FuelCalc* FC) { return FC->fr_ThinSlash[5]; }
+    public static float daz(FuelCalc* FC) { return FC->fr_ThinSlash[6]; }
+    public static float dba(FuelCalc* FC) { return FC->fr_ThinSlash[7]; }
+    public static float dbb(FuelCalc* FC) { return FC->fr_ThinSlash[8]; }
+    public static float dbc(FuelCalc* FC) { return FC->fr_ToPile[0]; }
+    public static float dbd(FuelCalc* FC) { return FC->fr_ToPile[1]; }
+    public static float dbe(FuelCalc* FC) { return FC->fr_ToPile[2]; }
+    public static float dbf(FuelCalc* FC) { return FC->fr_ToPile[3]; }
+    public static float dbg(FuelCalc* FC) { return FC->fr_ToPile[4]; }
+    public static float dbh(FuelCalc* FC) { return FC->fr_ToPile[5]; }
+    public static float dbi(FuelCalc* FC) { return FC->fr_ToPile[6]; }
+    public static float dbj(FuelCalc* FC) { return FC->fr_ToPile[7]; }
+    public static float dbk(FuelCalc* FC) { return FC->fr_ToPile[8]; }
+    public static float dbl(FuelCalc* FC) { return FC->fr_ToPile[9]; }
+    public static float dbm(FuelCalc* FC) { return FC->fr_ToPile[10]; }
+    public static float dbn(FuelCalc* FC) { return FC->fr_ToPile[11]; }
+    public static float dbo(FuelCalc* FC) { return FC->fr_ToPile[12]; }
+    public static float dbp(FuelCalc* FC) { return FC->fr_ToPile[13]; }
+    public static float dbq(FuelCalc* FC) { return FC->fr_Post[1]; }
+    public static float dbr(FuelCalc* FC) { return FC->fr_Post[2]; }
+    public static float dbs(FuelCalc* FC) { return FC->fr_Post[3]; }
+    public static float dbt(FuelCalc* FC) { return FC->fr_Post[0]; }
+    public static float dbu(FuelCalc* FC) { return FC->fr_Post[4]; }
+    public static float dbv(FuelCalc* FC) { return FC->fr_Post[5]; }
+    public static float dbw(FuelCalc* FC) { return FC->fr_Post[6]; }
+    public static float dbx(FuelCalc* FC) { return FC->fr_Post[7]; }
+    public static float dby(FuelCalc* FC) { return FC->fr_Post[8]; }
+    public static float dbz(FuelCalc* FC) { return FC->fr_Post[9]; }
+    public static float dca(FuelCalc* FC) { return FC->fr_Post[10]; }
+    public static float dcb(FuelCalc* FC) { return FC->fr_Post[11]; }
+    public static float dcc(FuelCalc* FC) { return FC->fr_Post[12]; }
+    public static float dcd(FuelCalc* FC) { return FC->fr_Post[13]; }
+    public static float dce(FuelCalc* FC) { return FC->fr_Pre[0]; }
+    public static float dcf(FuelCalc* FC) { return FC->fr_Pre[1]; }
+    public static float dcg(FuelCalc* FC) { return FC->fr_Pre[2]; }
+    public static float dch(FuelCalc* FC) { return FC->fr_Pre[3]; }
+    public static float dci(FuelCalc* FC) { return FC->fr_Pre[4]; }
+    public static float dcj(FuelCalc* FC) { return FC->fr_Pre[5]; }
+    public static float dck(FuelCalc* FC) { return FC->fr_Pre[6]; }
+    public static float dcl(FuelCalc* FC) { return FC->fr_Pre[7]; }
+    public static float dcm(FuelCalc* FC) { return FC->fr_Pre[8]; }
+    public static float dcn(FuelCalc* FC) { return FC->fr_Pre[9]; }
+    public static float dco(FuelCalc* FC) { return FC->fr_Pre[10]; }
+    public static float dcp(FuelCalc* FC) { return FC->fr_Pre[11]; }
+    public static float dcq(FuelCalc* FC) { return FC->fr_Pre[12]; }
+    public static float dcr(FuelCalc* FC) { return FC->fr_Pre[13]; }
+    /// <summary>
+    /// Two pie points on the series, left and removed, and the removed percent in the box.
+    /// </summary>
+    public static void TimberGraphs(System.Windows.Forms.DataVisualization.Charting.Chart ch, System.Windows.Forms.TextBox tx, string s_Series, float f_Left, float f_Removed)
+    {
+        ch.Series[s_Series].Points.Clear();
+        ch.Series[s_Series].Points.AddY(f_Left);
+        ch.Series[s_Series].Points.AddY(f_Removed);
+        float f_Tot = f_Left + f_Removed;
+        tx.Text = (f_Tot > 0f ? 100f * f_Removed / f_Tot : 0f).ToString("F0");
+    }
+
+    // Event flags set by the windows (2: the graph window closed); nothing waits on them.
+    public static int[] ir_Event = new int[8];
+    public static void _SetEvent(int i) { ir_Event[i] = 1; }
 }

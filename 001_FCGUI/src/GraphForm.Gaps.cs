@@ -1,6 +1,58 @@
-// Issue 5 fills this file.
+using System.Drawing;
+using System.Windows.Forms;
+using System.Windows.Forms.DataVisualization.Charting;
+
 public partial class GraphForm
 {
-    public unsafe int StandWatch_PrePost(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public void Print_Click(object sender, System.EventArgs e) { throw new System.NotImplementedException(); }
+    /// <summary>
+    /// Keeps the pre values (index 0) and each run's post values of basal area, density, canopy
+    /// fuel load and CBD, up to the 52 floats of each buffer (the oldest run drops out), and
+    /// redraws the stand watch chart.
+    /// </summary>
+    public unsafe int StandWatch_PrePost(FuelCalc* FC)
+    {
+        int iN = iN_StandWatch + 1;
+        float*[] fr = { fr_Basal, fr_Density, fr_AvailFuel, fr_CBD };
+        float[] f_Pre = { Module1.czo(FC), Module1.czn(FC), Module1.czm(FC), Module1.czj(FC) };
+        float[] f_Post = { Module1.czy(FC), Module1.czx(FC), Module1.czw(FC), Module1.czt(FC) };
+        for (int k = 0; k < 4; k++)
+        {
+            if (iN > 51)
+                for (int i = 1; i < 51; i++) fr[k][i] = fr[k][i + 1];
+            fr[k][0] = f_Pre[k];
+            fr[k][iN > 51 ? 51 : iN] = f_Post[k];
+        }
+        iN_StandWatch = iN > 51 ? 51 : iN;
+        StandWatch_CBC();
+        return 1;
+    }
+
+    /// <summary>
+    /// The context menu's items on the clicked chart: print, preview, page setup, save to a PNG
+    /// file, copy to the clipboard.
+    /// </summary>
+    public void Print_Click(object sender, System.EventArgs e)
+    {
+        Chart ch = _cmenuGraph.SourceControl as Chart;
+        if (s_PrintGraph == "FineFuel") ch = _chFuels;
+        else if (s_PrintGraph == "CoarseFuel") ch = _chFuels1kHr;
+        else if (s_PrintGraph == "StandWatch") ch = _chStandWatch;
+        if (ch == null) return;
+        if (sender == Print) ch.Printing.Print(true);
+        else if (sender == PrintPreview) ch.Printing.PrintPreview();
+        else if (sender == PrintPageSetup) ch.Printing.PageSetup();
+        else if (sender == saveToolStripMenuItem)
+        {
+            SaveFileDialog sfd = new SaveFileDialog();
+            sfd.Filter = "PNG image (*.png)|*.png";
+            sfd.FileName = s_PrintGraph + ".png";
+            if (sfd.ShowDialog() == DialogResult.OK) ch.SaveImage(sfd.FileName, ChartImageFormat.Png);
+        }
+        else if (sender == saveToClipboardToolStripMenuItem)
+        {
+            Bitmap bm = new Bitmap(ch.Width, ch.Height);
+            ch.DrawToBitmap(bm, new Rectangle(0, 0, ch.Width, ch.Height));
+            Clipboard.SetImage(bm);
+        }
+    }
 }
