@@ -359,6 +359,11 @@ public static unsafe partial class Module1
             FC->fr_Consumed[c] = (float)(dr_Share[c] * f_Left);
             FC->fr_Post[c] = f_Left - FC->fr_Consumed[c];
         }
+        for (int k = 0; k < 2 && FC->f_FuelBedDepth > 0f; k++)
+        {
+            float* fr = k == 0 ? FC->fr_Pre : FC->fr_Post;
+            FC->fr_FuelBedBD[k] = (fr[iL_Litter] + fr[iL_1Hr] + fr[iL_10Hr] + fr[iL_100Hr]) * 2000f / 43560f / FC->f_FuelBedDepth;
+        }
         FC->f_PileBurned = FC->iS_Pile != 0 ? FC->f_PileBurn / 100f * FC->f_PileTotal : 0f;
         FC->f_PilePostTotal = FC->f_PileTotal - FC->f_PileBurned;
 

@@ -56,6 +56,7 @@ public unsafe partial struct FuelCalc
     public float f_Moi10Hr, f_Moi1kHr, f_MoiDuff, f_DuffDepth, f_MosLicPct, f_ScorchHgt;
     public int i_Region, i_Season;
     public float f_CBHThreshold; // kg/m3, 0.012
+    public float f_FuelBedDepth; // ft, for the fuel bed bulk density
 
     // --- stand measures, [0] pre and [1] post ---
     public fixed float fr_BA[2];
@@ -69,7 +70,7 @@ public unsafe partial struct FuelCalc
     public fixed float fr_CanFuel[2];
     public fixed float fr_Cover[2];
     public fixed float fr_ExcStemDen[2];
-    public fixed float fr_FuelBedBD[2];
+    public fixed float fr_FuelBedBD[2]; // lb/ft3, litter to 100-hr over the fuel bed depth
     // --- timber, [0] standing and [1] harvested ---
     public fixed float fr_CubicFt[2];
     public fixed float fr_BoardFt[2];

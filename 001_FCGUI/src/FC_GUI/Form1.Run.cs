@@ -103,8 +103,10 @@ namespace FC_GUI
             FC->f_DuffDepth = Run_Num(_txBroBurDufDep.Text);
             FC->f_MosLicPct = Run_Num(_txBroBurMosLicPer.Text);
             FC->f_ScorchHgt = Run_Num(_txBroBurScoHgt.Text);
+            FC->f_FuelBedDepth = Run_Num(_txFMSFuelBedDepth.Text);
             FC->i_Region = Math.Max(0, Array.IndexOf(new String[] { "InteriorWest", "PacificWest", "NorthEast", "SouthEast" }, _cbRegion.Text));
-            FC->i_Season = Math.Max(0, Array.IndexOf(new String[] { "Spring", "Summer", "Fall", "Winter" }, _cbSeason.Text));
+            FC->i_Season = Array.IndexOf(new String[] { "Spring", "Summer", "Fall", "Winter" }, _cbSeason.Text);
+            if (FC->i_Season < 0) FC->i_Season = 1;
 
             int iN = 0;
             foreach (DataGridViewRow r in dataGridView1.Rows) if (!r.IsNewRow) iN++;
