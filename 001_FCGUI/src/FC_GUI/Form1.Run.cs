@@ -168,7 +168,7 @@ namespace FC_GUI
                 f_Slash += FC->fr_ThinSlash[c] + FC->fr_PrunSlash[c];
                 f_Con += FC->fr_Consumed[c];
                 f_Post += FC->fr_Post[c];
-                f_Piled += FC->fr_ToPile[c];
+                if (FC->iS_Pile != 0 && c < Module1.iL_Duff) f_Piled += FC->f_PileGround / 100f * FC->fr_Pre[c];
             }
             Pre_TotalFuel.Text = f_Pre.ToString(s_F);
             _tx_ThinTotal.Text = f_Slash.ToString(s_F);
@@ -206,12 +206,13 @@ namespace FC_GUI
                 r.Cells[11].Value = FC->a_Tree[r.Index].f_Killed.ToString("F2");
             }
 
-            // CBD profile: layer height against the running mean, pre and post.
-            for (int k = 0; k < 2 && k < _chCBD.Series.Count; k++)
+            // CBD profile: the running mean (x) at each layer height (y), pre and post.
+            for (int k = 0; k < 2; k++)
             {
                 float* fr_P = k == 0 ? FC->fr_ProfPre : FC->fr_ProfPost;
-                _chCBD.Series[k].Points.Clear();
-                for (int i = 0; i < FC->iN_Prof; i++) _chCBD.Series[k].Points.AddXY(i, fr_P[i]);
+                System.Windows.Forms.DataVisualization.Charting.Series se = _chCBD.Series[k == 0 ? "Pre" : "Post"];
+                se.Points.Clear();
+                for (int i = 0; i < FC->iN_Prof; i++) se.Points.AddXY(fr_P[i], i);
             }
         }
 
