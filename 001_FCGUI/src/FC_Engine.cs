@@ -362,7 +362,7 @@ public static unsafe partial class Module1
         for (int k = 0; k < 2 && FC->f_FuelBedDepth > 0f; k++)
         {
             float* fr = k == 0 ? FC->fr_Pre : FC->fr_Post;
-            FC->fr_FuelBedBD[k] = (fr[iL_Litter] + fr[iL_1Hr] + fr[iL_10Hr] + fr[iL_100Hr]) * 2000f / 43560f / FC->f_FuelBedDepth;
+            FC->fr_FuelBedBD[k] = (fr[iL_Litter] + fr[iL_1Hr] + fr[iL_10Hr] + fr[iL_100Hr]) * 0.22417f / (FC->f_FuelBedDepth * 0.3048f); // tons/acre to kg/m2, ft to m
         }
         FC->f_PileBurned = FC->iS_Pile != 0 ? FC->f_PileBurn / 100f * FC->f_PileTotal : 0f;
         FC->f_PilePostTotal = FC->f_PileTotal - FC->f_PileBurned;

@@ -70,7 +70,7 @@ public unsafe partial struct FuelCalc
     public fixed float fr_CanFuel[2];
     public fixed float fr_Cover[2];
     public fixed float fr_ExcStemDen[2];
-    public fixed float fr_FuelBedBD[2]; // lb/ft3, litter to 100-hr over the fuel bed depth
+    public fixed float fr_FuelBedBD[2]; // kg/m3, litter to 100-hr over the fuel bed depth
     // --- timber, [0] standing and [1] harvested ---
     public fixed float fr_CubicFt[2];
     public fixed float fr_BoardFt[2];
