@@ -12,7 +12,7 @@ run() {  # run <project folder> <test dll name>
     dotnet build "tests/$1" -nologo -v q
     out="tests/$1/bin/Debug/net48"
     cp "$RUNNER"/* "$out"/
-    (cd "$out" && xvfb-run -a mono xunit.console.exe "$2")
+    (cd "$out" && xvfb-run -a mono xunit.console.exe "$2" -parallel none)
 }
 
 dotnet build 002_Nexus/example -nologo -v q
