@@ -1,12 +1,154 @@
-// Issue 6 fills this file.
+using System;
+using System.Drawing;
+using System.IO;
+using System.Windows.Forms;
+using System.Windows.Forms.DataVisualization.Charting;
+
+/// <summary>
+/// The burn's emissions: totals per pollutant (Module1.iE_*) and their series over burn time.
+/// </summary>
+public unsafe partial struct FuelCalc
+{
+    public fixed float fr_EmiFla[7];    // flaming, lb/acre
+    public fixed float fr_EmiSmo[7];    // smoldering, lb/acre
+    // Series, one sample per 0.25 min: pollutant j at [j * 1000 + i] (lb/acre), fire intensity
+    // at [7 * 1000 + i] (Btu/ft2/min); a negative PM2.5 ends the data.
+    public int iN_Emis;
+    public fixed float fr_EmiSer[8000];
+}
+
 public unsafe partial class Grap_Emis
 {
-    public int Set_FuelCalc(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public int SetEmiTot(FuelCalc* FC) { throw new System.NotImplementedException(); }
-    public int Axis_Mngr() { throw new System.NotImplementedException(); }
-    public void printToolStripMenuItem_Click(object sender, System.EventArgs e) { throw new System.NotImplementedException(); }
+    /// <summary>
+    /// Copies the run's series, count and totals into the window's buffers.
+    /// </summary>
+    public int Set_FuelCalc(FuelCalc* FC)
+    {
+        float*[] fr = { fr_PM25, fr_PM10, fr_CH4, fr_CO2, fr_CO, fr_NOX, fr_SO2, fr_Int };
+        for (int j = 0; j < 8; j++)
+            for (int i = 0; i < Module1.N_EMISER; i++)
+                fr[j][i] = FC->fr_EmiSer[j * Module1.N_EMISER + i];
+        i_Cnt = FC->iN_Emis;
+        f_fPM25 = FC->fr_EmiFla[Module1.iE_PM25]; f_sPM25 = FC->fr_EmiSmo[Module1.iE_PM25];
+        f_fPM10 = FC->fr_EmiFla[Module1.iE_PM10]; f_sPM10 = FC->fr_EmiSmo[Module1.iE_PM10];
+        f_fCH4 = FC->fr_EmiFla[Module1.iE_CH4]; f_sCH4 = FC->fr_EmiSmo[Module1.iE_CH4];
+        f_fCO2 = FC->fr_EmiFla[Module1.iE_CO2]; f_sCO2 = FC->fr_EmiSmo[Module1.iE_CO2];
+        f_fCO = FC->fr_EmiFla[Module1.iE_CO]; f_sCO = FC->fr_EmiSmo[Module1.iE_CO];
+        f_fNOX = FC->fr_EmiFla[Module1.iE_NOX]; f_sNOX = FC->fr_EmiSmo[Module1.iE_NOX];
+        f_fSO2 = FC->fr_EmiFla[Module1.iE_SO2]; f_sSO2 = FC->fr_EmiSmo[Module1.iE_SO2];
+        return 1;
+    }
+
+    /// <summary>
+    /// Flaming, smoldering and total boxes, lb/acre.
+    /// </summary>
+    public int SetEmiTot(FuelCalc* FC)
+    {
+        TextBox[] tx_Fl = { _txGEflPM25, _txGEflPM10, _txGEflCH4, _txGEflCO2, _txGEflCO, _txGEflNOX, _txGEflSO2 };
+        TextBox[] tx_Sm = { _txGEsmPM25, _txGEsmPM10, _txGEsmCH4, _txGEsmCO2, _txGEsmCO, _txGEsmNOX, _txGEsmSO2 };
+        TextBox[] tx_To = { _txGEtotPM25, _txGEtotPM10, _txGEtotCH4, _txGEtotCO2, _txGEtotCO, _txGEtotNOX, _txGEtotSO2 };
+        for (int j = 0; j < Module1.N_EMIS; j++)
+        {
+            tx_Fl[j].Text = FC->fr_EmiFla[j].ToString("0.0");
+            tx_Sm[j].Text = FC->fr_EmiSmo[j].ToString("0.0");
+            tx_To[j].Text = (FC->fr_EmiFla[j] + FC->fr_EmiSmo[j]).ToString("0.0");
+        }
+        return 1;
+    }
+
+    /// <summary>
+    /// Axis limits: a positive number typed in _txXAxis / _txYAxis, else the burn time and the
+    /// largest checked series rounded up to its interval.
+    /// </summary>
+    public int Axis_Mngr()
+    {
+        float f_X, f_Y;
+        if (!float.TryParse(_txXAxis.Text, out f_X) || f_X < 1)
+            f_X = Math.Max(i_Minutes, 1);
+        if (!float.TryParse(_txYAxis.Text, out f_Y) || f_Y < 1)
+        {
+            float f_Max = Max_Emis();
+            float f_Iv = Module1._AxisY_Interal(f_Max);
+            f_Y = Math.Max((float)Math.Ceiling(f_Max / f_Iv) * f_Iv, 1);
+        }
+        Axis_Set((int)f_X, (int)Math.Ceiling(f_Y));
+        return 1;
+    }
+
+    /// <summary>
+    /// The chart menu: print, print preview, page setup, save as PNG beside the plot file,
+    /// copy to the clipboard.
+    /// </summary>
+    public void printToolStripMenuItem_Click(object sender, System.EventArgs e)
+    {
+        if (sender == printToolStripMenuItem)
+            _chGrap_Emis.Printing.Print(true);
+        else if (sender == printPreviewToolStripMenuItem)
+            _chGrap_Emis.Printing.PrintPreview();
+        else if (sender == printPageSetupToolStripMenuItem)
+            _chGrap_Emis.Printing.PageSetup();
+        else if (sender == saveToFileToolStripMenuItem)
+            _chGrap_Emis.SaveImage(Path.Combine(s_PltPth ?? "", "FuelCalc-Emissions.png"), ChartImageFormat.Png);
+        else if (sender == saveToClipboardToolStripMenuItem)
+        {
+            Bitmap bm = new Bitmap(_chGrap_Emis.Width, _chGrap_Emis.Height);
+            _chGrap_Emis.DrawToBitmap(bm, new Rectangle(0, 0, bm.Width, bm.Height));
+            Clipboard.SetImage(bm);
+        }
+    }
 }
+
 public static unsafe partial class Module1
 {
-    public static float _AxisY_Interal(float f_Max) { throw new System.NotImplementedException(); }
+    public const int iE_PM25 = 0, iE_PM10 = 1, iE_CH4 = 2, iE_CO2 = 3, iE_CO = 4, iE_NOX = 5, iE_SO2 = 6,
+        N_EMIS = 7, N_EMISER = 1000;
+
+    /// <summary>
+    /// A round axis interval (1, 2 or 5 times a power of ten) giving 5 to 10 steps up to f_Max.
+    /// For 437 it is 50.
+    /// </summary>
+    public static float _AxisY_Interal(float f_Max)
+    {
+        if (f_Max <= 0)
+            return 1f;
+        double p = Math.Pow(10, Math.Floor(Math.Log10(f_Max)));
+        double r = f_Max / p;
+        return (float)(r <= 2 ? p * 0.2 : r <= 5 ? p * 0.5 : p);
+    }
+
+    /// <summary>
+    /// Fills FC's emission series from its totals. Sample i covers minutes 0.25 i to 0.25 (i + 1):
+    /// flaming goes out evenly over the first 2 minutes, smoldering from the start decaying
+    /// exponentially with a 20-minute time constant (a plain shape, no published source); once
+    /// less than 0.5% is left the last sample takes the rest and a -1 PM2.5 ends the data. The
+    /// samples add up to the totals. Intensity is heat released (8000 Btu/lb) per ft2 and minute.
+    /// </summary>
+    public static int Emis_Series(FuelCalc* FC, float f_CFla, float f_CSmo)
+    {
+        float* s = FC->fr_EmiSer;
+        for (int i = 0; i < 8 * N_EMISER; i++)
+            s[i] = 0;
+        FC->iN_Emis = 0;
+        if (f_CFla + f_CSmo <= 0)
+            return 1;
+        double d_Left = 1;
+        int n = 0;
+        while (n < N_EMISER - 1)
+        {
+            double d_Fla = n < 8 ? 1.0 / 8 : 0;
+            double d_Next = Math.Exp(-0.25 * (n + 1) / 20.0);
+            bool b_Last = n >= 7 && d_Next < 0.005;
+            double d_Smo = b_Last ? d_Left : d_Left - d_Next;
+            d_Left = d_Next;
+            for (int j = 0; j < N_EMIS; j++)
+                s[j * N_EMISER + n] = (float)(FC->fr_EmiFla[j] * d_Fla + FC->fr_EmiSmo[j] * d_Smo);
+            s[N_EMIS * N_EMISER + n] = (float)((f_CFla * d_Fla + f_CSmo * d_Smo) * 2000 * 8000 / 43560 / 0.25);
+            n++;
+            if (b_Last)
+                break;
+        }
+        s[n] = -1;
+        FC->iN_Emis = n + 1;
+        return 1;
+    }
 }

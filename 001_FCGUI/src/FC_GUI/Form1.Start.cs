@@ -66,6 +66,7 @@ namespace FC_GUI
             cf._gb_TimberVolume = _gb_TimberVolume;
 
             iS_NexReg = Nex_RegDLL();
+            Emis_Init();
             RestoreIniPrj();
             iS_Init = 1;
             return 1;
