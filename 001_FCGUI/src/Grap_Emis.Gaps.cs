@@ -119,9 +119,9 @@ public static unsafe partial class Module1
     /// <summary>
     /// Fills FC's emission series from its totals. Sample i covers minutes 0.25 i to 0.25 (i + 1):
     /// flaming goes out evenly over the first 2 minutes, smoldering from the start decaying
-    /// exponentially with a 20-minute time constant (a plain shape, no published source); once
-    /// less than 0.5% is left the last sample takes the rest and a -1 PM2.5 ends the data. The
-    /// samples add up to the totals. Intensity is heat released (8000 Btu/lb) per ft2 and minute.
+    /// exponentially with a 20-minute time constant up to 2 hours (a plain shape, no published
+    /// source), scaled so the samples add up to the totals; a -1 PM2.5 ends the data. Intensity
+    /// is heat released (8000 Btu/lb) per ft2 and minute.
     /// </summary>
     public static int Emis_Series(FuelCalc* FC, float f_CFla, float f_CSmo)
     {
@@ -131,21 +131,15 @@ public static unsafe partial class Module1
         FC->iN_Emis = 0;
         if (f_CFla + f_CSmo <= 0)
             return 1;
-        double d_Left = 1;
-        int n = 0;
-        while (n < N_EMISER - 1)
+        int n = 480;
+        double d_Norm = 1 - Math.Exp(-0.25 * n / 20.0);
+        for (int i = 0; i < n; i++)
         {
-            double d_Fla = n < 8 ? 1.0 / 8 : 0;
-            double d_Next = Math.Exp(-0.25 * (n + 1) / 20.0);
-            bool b_Last = n >= 7 && d_Next < 0.005;
-            double d_Smo = b_Last ? d_Left : d_Left - d_Next;
-            d_Left = d_Next;
+            double d_Fla = i < 8 ? 1.0 / 8 : 0;
+            double d_Smo = (Math.Exp(-0.25 * i / 20.0) - Math.Exp(-0.25 * (i + 1) / 20.0)) / d_Norm;
             for (int j = 0; j < N_EMIS; j++)
-                s[j * N_EMISER + n] = (float)(FC->fr_EmiFla[j] * d_Fla + FC->fr_EmiSmo[j] * d_Smo);
-            s[N_EMIS * N_EMISER + n] = (float)((f_CFla * d_Fla + f_CSmo * d_Smo) * 2000 * 8000 / 43560 / 0.25);
-            n++;
-            if (b_Last)
-                break;
+                s[j * N_EMISER + i] = (float)(FC->fr_EmiFla[j] * d_Fla + FC->fr_EmiSmo[j] * d_Smo);
+            s[N_EMIS * N_EMISER + i] = (float)((f_CFla * d_Fla + f_CSmo * d_Smo) * 2000 * 8000 / 43560 / 0.25);
         }
         s[n] = -1;
         FC->iN_Emis = n + 1;
