@@ -132,15 +132,10 @@ namespace FC_GUI
             Run_Show();
             graphForm.Update(FC, Plt_GetPath());
 
-            // ---- Later issues add their steps here (fuel models, crown fire, emissions). ----
+            // Fuel models, crown fire indexes and emissions.
             Run_FC_After(FC);
             return 1;
         }
-
-        /// <summary>
-        /// Steps after the treatment run; issue 6 fills (fuel models, Nexus, emissions).
-        /// </summary>
-        unsafe public int Run_FC_After(FuelCalc* FC) { return 1; }
 
         /// <summary>
         /// Writes FC's results into the main window's boxes, the tree grid and the CBD profile.
