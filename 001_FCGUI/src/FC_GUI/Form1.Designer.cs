@@ -2318,7 +2318,7 @@ namespace FC_GUI
 			// Form1
 			this.AutoScaleDimensions = new SizeF(6F, 13F);
 			this.AutoScaleMode = AutoScaleMode.Font;
-			this.AutoScroll = true;
+			this.AutoScroll = false;
 			this.ClientSize = new Size(1384, 986);
 			this.Controls.Add(this._chCBD);
 			this.Controls.Add(this._gb_TimberVolume);
