@@ -13,7 +13,7 @@ Public Class clsNexusInputs
 	
 	'Active Fire
 	Public CrownFuelLoad As Double
-	Public HCrown As Double                'crown depth in feet
+	Public HCrown As Double                'heat content of crown fuel, Btu/lb
 	Public CanopyBaseHeight As Double
 	Public ShrubTransFlameLength As Double 'Flame Length at which shrub fires transition from understory to overstory -- only used when fuel/veg type is shrub; otherwise, = 0
 	Public CanopyBulkDensity As Double

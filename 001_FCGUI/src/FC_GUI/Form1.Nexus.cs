@@ -157,7 +157,9 @@ namespace FC_GUI
                 ins.CanopyBaseHeight = FC->fr_CBH[k];
                 ins.CanopyBulkDensity = FC->fr_CBD[k];
                 ins.CrownFuelLoad = FC->fr_CanFuel[k];
-                ins.HCrown = Math.Max(0, FC->fr_StdHgt[k] - FC->fr_CBH[k]);
+                // The library multiplies HCrown by the load as the crown fuel's heat content (Btu/lb),
+                // whatever its comment says; 7745 is the value it uses itself.
+                ins.HCrown = 7745;
                 ins.ConiferFoliarMC = a->f_MoiFoliar;
                 ins.OpenWindSpeed = a->f_WindSpeed;
                 ins.PercentSlope = (int)a->f_Slope;
