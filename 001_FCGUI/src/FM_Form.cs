@@ -15,6 +15,7 @@ public partial class FM_Form : Form
   
     public String s_PrjPath ;
     public String s_OS;     // operating system
+    public OdbcConnection fm_Conn;  // the open FireMon database, null when none
     public FM_Form()
     {
        
@@ -151,6 +152,7 @@ public partial class FM_Form : Form
         this._btCloseDB.Text = "Close Database";
         this.toolTip1.SetToolTip(this._btCloseDB, resources.GetString("_btCloseDB.ToolTip"));
         this._btCloseDB.UseVisualStyleBackColor = true;
+        this._btCloseDB.Click += new System.EventHandler(this._btCloseDB_Click);
         // 
         // _btHelp
         // 
@@ -210,13 +212,34 @@ public partial class FM_Form : Form
     #region
     public void _btOpen_Click(Object sender, EventArgs e)
     {
+        OpenFileDialog ofd = new OpenFileDialog();
+        ofd.Filter = "FireMon databases (*.mdb)|*.mdb|All files (*.*)|*.*";
+        if (ofd.ShowDialog() != DialogResult.OK)
+            return;
+        if (DB_Open(ofd.FileName) < 0)
+            MessageBox.Show("Can't open the database " + ofd.FileName + "\r\n" + s_FmErr, "FIREMON Export");
     }
 
     //**********************************************************************
 
     public void _cbRegId_SelectedIndexChanged(Object sender, EventArgs e)
     {
-      
+        // The projects of the chosen registration.
+        _cbProjectId.Items.Clear();
+        _cbProjectId.Text = "";
+        if (fm_Conn == null)
+            return;
+        foreach (Object[] r in FM_Rows("SELECT ProjectID FROM Project WHERE RegID = ? ORDER BY ProjectID", _cbRegId.Text))
+            _cbProjectId.Items.Add(Convert.ToString(r[0]));
+        if (_cbProjectId.Items.Count > 0)
+            _cbProjectId.SelectedIndex = 0;
+    }
+
+    //**********************************************************************
+
+    public void _btCloseDB_Click(Object sender, EventArgs e)
+    {
+        DB_Close();
     }
     //**********************************************************************
 
@@ -232,6 +255,20 @@ public partial class FM_Form : Form
 
     public void _btRun_Click(Object sender, EventArgs e)
     {
+        if (fm_Conn == null || _cbProjectId.Text == "")
+        {
+            MessageBox.Show("Open a database and choose a Reg Id and a Project Id first", "FIREMON Export");
+            return;
+        }
+        // The tree file is written beside the plot file, as <plot file>-Trees.csv.
+        SaveFileDialog sfd = new SaveFileDialog();
+        sfd.InitialDirectory = s_PrjPath;
+        sfd.FileName = _cbProjectId.Text + ".csv";
+        sfd.Filter = "Plot files (*.csv)|*.csv|All files (*.*)|*.*";
+        if (sfd.ShowDialog() != DialogResult.OK)
+            return;
+        int i_N = Export_Plots(sfd.FileName);
+        MessageBox.Show(i_N + " plots written to " + sfd.FileName + "\r\nTrees: " + sfd.FileName + "-Trees.csv", "FIREMON Export");
     }
 
 
