@@ -106,7 +106,7 @@ public partial class FM_Form
                 s += "," + FM_Fmt(FM_Num(p[i]));
             sw_Plt.WriteLine(s + "," + FM_Fmt(FM_Num(p[17]) * d_DuffBD * d_InchToTons) + ",0,0,0,0,0");
 
-            // Trees: TPA is the tree count over the macro plot's acres.
+            // Trees: TPA is the tree count over the macro plot's acres; a dead tree stands as a snag.
             int i_Num = 0;
             foreach (Object[] t in FM_Rows("SELECT TagNo, Species, Status, DBH, Height, LiCrBHt, CrwnCl, TreeCount FROM Trees WHERE PlotID = ? ORDER BY TagNo", s_Id))
             {
@@ -116,13 +116,13 @@ public partial class FM_Form
                     continue;
                 String s_Crn = Convert.ToString(t[6]);
                 sw_Tre.WriteLine(s_Id + "," + FM_Fmt(FM_Num(t[0])) + "," + t[1] + "," + FM_Fmt(FM_Num(t[3])) + "," + FM_Fmt(FM_Num(t[4])) + "," +
-                    FM_Fmt(FM_Num(t[5])) + "," + (s_Crn == "" ? "N" : s_Crn) + "," + s_Sta + ",," + FM_Fmt(FM_Num(t[7]) / FM_Num(p[1])) + ",0.5");
+                    FM_Fmt(FM_Num(t[5])) + "," + (s_Crn == "" ? "N" : s_Crn) + "," + s_Sta + "," + (s_Sta == "D" ? "Y" : "N") + "," + FM_Fmt(FM_Num(t[7]) / FM_Num(p[1])) + ",0.5");
             }
             if (!_chSeedling.Checked)
                 continue;
             // Seedlings, counted on the micro plot, numbered after the plot's trees.
             foreach (Object[] t in FM_Rows("SELECT Species, SizeCl, [Count] FROM Seedlings WHERE PlotID = ? ORDER BY Species, SizeCl", s_Id))
-                sw_Tre.WriteLine(s_Id + "," + (++i_Num) + "," + t[0] + ",0," + FM_Fmt(d_SeedHgt[(int)FM_Num(t[1]) - 1]) + ",0,N,H,," +
+                sw_Tre.WriteLine(s_Id + "," + (++i_Num) + "," + t[0] + ",0," + FM_Fmt(d_SeedHgt[(int)FM_Num(t[1]) - 1]) + ",0,N,H,N," +
                     FM_Fmt(FM_Num(t[2]) / FM_Num(p[2])) + ",0.5");
         }
         sw_Plt.Close();

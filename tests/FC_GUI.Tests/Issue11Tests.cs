@@ -47,9 +47,9 @@ public class Issue11Tests
         Assert.Equal("PlotId,TreeNum,Species,DBH,Height,CrownHeight,CrownClass,Status,Snag,TPA,Retention", f[1][0]);
         // Tree TPA over the 0.1 and 0.2 acre macro plots, seedlings over the 0.01 acre micro plot.
         Assert.Equal(new[] {
-            "T01,1,PSME,14.2,78,24,D,H,,10,0.5", "T01,2,PIPO,9.5,52,18,C,H,,10,0.5", "T01,4,ABGR,4.1,22,6,S,H,,30,0.5",
-            "T01,5,ABGR,0,3.5,0,N,H,,100,0.5", "T01,6,PSME,0,0.75,0,N,H,,400,0.5",
-            "T02,1,PIPO,18.7,85,35,D,H,,5,0.5", "T02,3,PIPO,0,1.5,0,N,H,,200,0.5" }, f[1].Skip(1));
+            "T01,1,PSME,14.2,78,24,D,H,N,10,0.5", "T01,2,PIPO,9.5,52,18,C,H,N,10,0.5", "T01,4,ABGR,4.1,22,6,S,H,N,30,0.5",
+            "T01,5,ABGR,0,3.5,0,N,H,N,100,0.5", "T01,6,PSME,0,0.75,0,N,H,N,400,0.5",
+            "T02,1,PIPO,18.7,85,35,D,H,N,5,0.5", "T02,3,PIPO,0,1.5,0,N,H,N,200,0.5" }, f[1].Skip(1));
     }
 
     [Fact]
@@ -57,8 +57,8 @@ public class Issue11Tests
     {
         String[] t = Export(false, true)[1];
         Assert.Equal(new[] { "T01,1", "T01,2", "T01,3", "T01,4", "T02,1", "T02,2" }, t.Skip(1).Select(s => s.Substring(0, 5)));
-        Assert.Contains("T01,3,PSME,11,40,0,N,D,,10,0.5", t);
-        Assert.Contains("T02,2,PIPO,7.2,30,0,N,D,,10,0.5", t);
+        Assert.Contains("T01,3,PSME,11,40,0,N,D,Y,10,0.5", t);
+        Assert.Contains("T02,2,PIPO,7.2,30,0,N,D,Y,10,0.5", t);
     }
 
     [Fact]
