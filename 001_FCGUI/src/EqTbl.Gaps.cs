@@ -9,7 +9,7 @@ public partial class EqTbl
 {
     public const String s_EqTable = "EqTable.csv";
     public const String s_EqCoef = "EqCoef.csv";
-    public const String s_SamSpe = "SampleSpecies-Trees.csv";
+    public const String s_SamSpe = "SampleSpecies.csv";
 
     // one CSV line into fields; a field in double quotes may hold commas
     public static String[] CSV_Split(String s_Line)
@@ -87,15 +87,18 @@ public partial class EqTbl
     {
         String s_FN = Path.Combine(s_UserFolder, s_SamSpe);
         int iN = SamSpe_Write(s_FN);
-        MessageBox.Show(iN.ToString() + " sample trees written to\n" + s_FN, "Sample Species File");
+        MessageBox.Show(iN.ToString() + " sample trees written to\n" + s_FN + "-Trees.csv\n(plot file " + s_FN + ")", "Sample Species File");
         return iN;
     }
 
     /// <summary>
-    /// The sample trees in the tree file layout, plot "Sample"; returns the number of trees.
+    /// The sample trees in the tree file layout, plot "Sample", at s_FN + "-Trees.csv", with the
+    /// plot file s_FN (no loads) that the plot input menus open; returns the number of trees.
     /// </summary>
     public int SamSpe_Write(String s_FN)
     {
+        File.WriteAllLines(s_FN, new String[] { "PlotId," + String.Join(",", FC_GUI.Form1.s_PltHea),
+            "Sample" + new String(',', FC_GUI.Form1.s_PltHea.Length).Replace(",", ",0") });
         if (_dgEqTbl.Rows.Count <= 1)
             LoadGrid();
         List<String> l = new List<String>();
@@ -106,7 +109,7 @@ public partial class EqTbl
             if (r.IsNewRow || s_Spe == "") continue;
             l.Add("Sample," + l.Count + "," + s_Spe + ",10,60,25,C,H,,20,0.5");
         }
-        File.WriteAllLines(s_FN, l.ToArray());
+        File.WriteAllLines(s_FN + "-Trees.csv", l.ToArray());
         return l.Count - 1;
     }
 }

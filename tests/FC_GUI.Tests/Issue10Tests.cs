@@ -61,7 +61,7 @@ public class Issue10Tests
         EqTbl eq = EqTbl_Tmp();
         String s_FN = Path.Combine(eq.s_UserFolder, EqTbl.s_SamSpe);
         Assert.Equal(2, eq.SamSpe_Write(s_FN));
-        String[] sr = File.ReadAllLines(s_FN);
+        String[] sr = File.ReadAllLines(s_FN + "-Trees.csv");
         Assert.Equal("PlotId,TreeNum,Species,DBH,Height,CrownHeight,CrownClass,Status,Snag,TPA,Retention", sr[0]);
         Assert.Equal(new[] { "PSME", "PIPO" }, sr.Skip(1).Select(s => s.Split(',')[2]));
         Assert.All(sr.Skip(1), s => Assert.Equal(11, s.Split(',').Length));
