@@ -51,14 +51,14 @@ public partial class EqTbl
     }
 
     /// <summary>
-    /// Shows the reference of the biomass equation in the clicked cell (foliage to 3+ inch
-    /// branch columns); a header or a cell without an equation clears the boxes.
+    /// Shows the reference of the equation whose number the clicked cell holds (foliage through
+    /// mortality columns); a header or a cell without an equation clears the boxes.
     /// </summary>
     public int Reference(int i_Row, int i_Col)
     {
         _txReference.Text = "";
         _lbSource.Text = "";
-        if (i_Row < 0 || i_Row >= _dgEqTbl.Rows.Count || i_Col < Eq_Fol.Index || i_Col > Bra_3InchPlus.Index)
+        if (i_Row < 0 || i_Row >= _dgEqTbl.Rows.Count || i_Col < Eq_Fol.Index)
             return 0;
         String s_Eq = Convert.ToString(_dgEqTbl.Rows[i_Row].Cells[i_Col].Value).Trim();
         String s_FN = Path.Combine(s_UserFolder, s_EqCoef);

@@ -20,8 +20,8 @@ public class Issue10Tests
         String s_Dir = TmpDir();
         File.WriteAllLines(Path.Combine(s_Dir, "EqTable.csv"), new[] {
             "Num,Species,CommonName,HardCon,IncludeHardWood,Eq_Fol,Twig,Bra_1Inch,Bra_3Inch,Bra_3InchPlus,VertDist,CrnCls,CrownArea,MortEq",
-            "1,PSME,Douglas-fir,C,Y,1,2,2,2,2,1,1,1,PSME",
-            "2,PIPO,ponderosa pine,C,Y,3,4,4,4,,1,1,1,PIPO" });
+            "1,PSME,Douglas-fir,C,Y,1,2,2,2,2,U,Y,,4",
+            "2,PIPO,ponderosa pine,C,Y,3,4,4,4,,U,Y,,4" });
         File.WriteAllLines(Path.Combine(s_Dir, "EqCoef.csv"), new[] {
             "Num,Form,a,b,Reference",
             "1,lnW=a+b*lnD,-2.9,1.7,\"Brown, J.K. 1978. Weight and density of crowns.\"",
@@ -44,8 +44,11 @@ public class Issue10Tests
         Assert.Equal("Brown, J.K. 1978. Weight and density of crowns.", eq.Controls["_txReference"].Text);
         Assert.Contains("PSME", eq._lbSource.Text);
 
-        // a header, the ordering number and an empty cell hold no equation
-        foreach (int[] rc in new[] { new[] { -1, 5 }, new[] { 0, 0 }, new[] { 1, 9 } })
+        eq.Reference(1, eq.MortEq.Index);
+        Assert.Equal("Brown 1978 pine branchwood", eq.Controls["_txReference"].Text);
+
+        // a header, the ordering number, a code and an empty cell hold no equation
+        foreach (int[] rc in new[] { new[] { -1, 5 }, new[] { 0, 0 }, new[] { 0, 10 }, new[] { 1, 9 } })
         {
             eq._dgEqTbl_CellClick(null, new DataGridViewCellEventArgs(eq.Eq_Fol.Index, 1));
             Assert.NotEqual("", eq.Controls["_txReference"].Text);
