@@ -29,6 +29,7 @@ public partial class RPS_Wnd : Form
 
     public void Init()
     {
+        Module1.rps_Wnd = this;
         Module1.SMSt_Init();
         Module1.GSt_Init();
     }

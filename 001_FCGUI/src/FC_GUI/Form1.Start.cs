@@ -34,6 +34,7 @@ namespace FC_GUI
             graphForm = new GraphForm();
             grap_emis = new Grap_Emis();
             opttt = new OptTT();
+            Module1.s_UserFolder = s_UserFolder;
             rps = new RPS_Wnd();
             pltdata = new PltData();
             eqtbl = new EqTbl();
@@ -44,6 +45,10 @@ namespace FC_GUI
             eqtbl.s_UserFolder = s_UserFolder;
             rps._dgvRetPri = opttt._dgvRetPri;
             rps._cbSpeGrp = opttt._cbSpeGrp;
+            opttt.form1 = this;
+            opttt.rps = rps;
+            rps.GrpLisBox_OptTT();
+            opttt.Init();
 
             srf.strata = strata;
             srf._dgStrata = strata._dgStrata;
