@@ -1,0 +1,97 @@
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using FC_GUI;
+using Xunit;
+
+// Treatments, retention priorities and species groups (F6, F7).
+public class Issue7Tests
+{
+    [Fact]
+    public void SavedTreatment_RestoresEveryControl_AndIsKept()
+    {
+        Form1 f = new Form1();
+        Assert.Contains("Prune and pile", f._cbTreatment.Items.Cast<object>());
+        var l = f.Treat_Controls();
+        Assert.Contains(f._txThinCutEff, l); Assert.Contains(f._ckBroadBurn, l);
+        Assert.DoesNotContain(f._txBBCLitter, l);          // read-only output
+        foreach (Control c in l)
+        {
+            if (c is CheckBox) ((CheckBox)c).Checked = !((CheckBox)c).Checked;
+            else if (c is ComboBox) ((ComboBox)c).SelectedIndex = ((ComboBox)c).Items.Count - 1;
+            else c.Text = "7";
+        }
+        var s_Saved = l.ConvertAll(c => c is CheckBox ? ((CheckBox)c).Checked.ToString() : c.Text);
+        f.TreatmentSave("My treatment");
+        f._cbTreatment.SelectedItem = "Broadcast burn only";
+        Assert.Equal("Moderate", f._cmBroadBurnMoisture.Text);
+        f._cbTreatment.SelectedItem = "My treatment";
+        Assert.Equal(s_Saved, l.ConvertAll(c => c is CheckBox ? ((CheckBox)c).Checked.ToString() : c.Text));
+        f.Dispose();
+        Form1 g = new Form1();
+        Assert.Contains("My treatment", g._cbTreatment.Items.Cast<object>());
+        g.Dispose();
+    }
+
+    [Fact]
+    public void SpeciesGroup_OverridesDiameterClass()
+    {
+        Form1 f = new Form1();
+        Assert.Equal(50f / 99f, f.RetPri_Lookup("Keep large", "PIPO", 12.5f), 4);
+        Assert.Equal(1f, f.RetPri_Lookup("Keep fire resistant", "PIPO", 12.5f), 4);
+        Assert.Equal(5f / 99f, f.RetPri_Lookup("Keep fire resistant", "ABGR", 12.5f), 4);
+        Assert.Equal(50f / 99f, f.RetPri_Lookup("Keep fire resistant", "PICO", 12.5f), 4);  // not in the group
+        Assert.Equal(1f, f.RetPri_Lookup("Keep large", "PICO", 40f), 4);                  // 30+
+        Assert.Equal(-1f, f.RetPri_Lookup("No such set", "PIPO", 12f));
+        f.Dispose();
+    }
+
+    [Fact]
+    public void Verify_NamesTheWrongRow()
+    {
+        Form1 f = new Form1();
+        OptTT o = f.opttt;
+        Assert.Equal("", o.RetPri_Check());
+        Assert.Equal("", o.Treat_Check());
+        o._dgvRetPri.Rows[1].Cells[3].Value = "120";
+        Assert.Contains("row 2 (Keep fire resistant)", o.RetPri_Check());
+        o._dgvTreat.Rows[0].Cells["_txThinMinCutDia"].Value = "30";
+        Assert.Contains("row 1 (Thin from below to 0.10 CBD): the minimum", o.Treat_Check());
+        o._dgvTreat.Rows[0].Cells["_txPileSlash"].Value = "150";
+        Assert.Contains("_txPileSlash is a percent", o.Treat_Check());
+        o._btRetPri_LoadDefaults_Click(null, null);
+        o._btTreat_LoadDef_Click(null, null);
+        Assert.Equal("", o.RetPri_Check() + o.Treat_Check());
+        f.Dispose();
+    }
+
+    [Fact]
+    public void Group_SaveLoadDelete_FallsBackToNone()
+    {
+        Form1 f = new Form1();
+        RPS_Wnd r = f.rps;
+        Assert.Contains("PSME", r.Species.Items.Cast<object>());
+        r.Grp_New("Big pine");
+        Assert.Equal(0, r._dgSpecies.Rows.Count - 1);
+        r._dgSpecies.Rows.Add("PIPO", "20", "999", "99");
+        Assert.Equal(1, r.GrpGrid_Save("Big pine"));
+        Assert.Contains("Big pine", f.opttt._cbSpeGrp.Items.Cast<object>());
+        f.opttt._dgvRetPri.Rows[0].Cells[17].Value = "Big pine";
+        Assert.Equal(1f, f.RetPri_Lookup("Keep large", "PIPO", 24f), 4);
+        f.Dispose();
+
+        f = new Form1();                                   // from the files
+        r = f.rps;
+        Assert.Equal("Big pine", f.opttt._dgvRetPri.Rows[0].Cells[17].Value);
+        r._cbGrpNam.SelectedItem = "Big pine";
+        Assert.Equal("PIPO", r._dgSpecies.Rows[0].Cells[0].Value);
+        r.Delete();
+        Assert.DoesNotContain("Big pine", r._cbGrpNam.Items.Cast<object>());
+        Assert.DoesNotContain("Big pine", f.opttt._cbSpeGrp.Items.Cast<object>());
+        Assert.Equal("_None", f.opttt._dgvRetPri.Rows[0].Cells[17].Value);
+        Assert.DoesNotContain("Big pine", File.ReadAllText(Path.Combine(f.s_UserFolder, "SpeGroups.csv")));
+        Assert.Contains("Keep large,0,5,10,20,30,40,50,60,70,80,90,95,99,99,99,99,_None",
+            File.ReadAllText(Path.Combine(f.s_UserFolder, "RetPri.csv")));
+        f.Dispose();
+    }
+}
