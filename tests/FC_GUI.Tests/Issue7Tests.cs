@@ -37,6 +37,17 @@ public class Issue7Tests
     public void SpeciesGroup_OverridesDiameterClass()
     {
         Form1 f = new Form1();
+        Assert.Equal("", f.Run_BadInput());
+        f.dataGridView1.Rows.Clear();
+        f.dataGridView1.Rows.Add("1", "PIPO", "12", "60", "20", "D", "H", "", "100", "0.5");
+        f.dataGridView1.Rows.Add("2", "ABGR", "12", "60", "20", "D", "H", "", "100", "0.5");
+        f._ckThin.Checked = true; f._cbThinning.Text = "Density"; f._txThinCriVal.Text = "100"; f._txThinCutEff.Text = "100";
+        f._txThinMinCutDia.Text = "0"; f._txThinMaxCutDia.Text = "30";
+        f._cbRetPri.SelectedItem = "Keep fire resistant";          // applies the set and runs
+        Assert.Equal("1", f.dataGridView1.Rows[0].Cells[9].Value);
+        Assert.Equal(5f / 99f, float.Parse((string)f.dataGridView1.Rows[1].Cells[9].Value), 4);
+        Assert.Equal(0.0, double.Parse((string)f.dataGridView1.Rows[0].Cells[10].Value));
+        Assert.Equal(100.0, double.Parse((string)f.dataGridView1.Rows[1].Cells[10].Value));
         Assert.Equal(50f / 99f, f.RetPri_Lookup("Keep large", "PIPO", 12.5f), 4);
         Assert.Equal(1f, f.RetPri_Lookup("Keep fire resistant", "PIPO", 12.5f), 4);
         Assert.Equal(5f / 99f, f.RetPri_Lookup("Keep fire resistant", "ABGR", 12.5f), 4);

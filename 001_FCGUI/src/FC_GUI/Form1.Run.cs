@@ -244,12 +244,6 @@ namespace FC_GUI
         }
 
         /// <summary>
-        /// The retention of a species and diameter in the set s_Set, -1 for no value. Issue 7 fills
-        /// it from the retention priority grid.
-        /// </summary>
-        public float RetPri_Lookup(String s_Set, String s_Species, float f_DBH) { return -1f; }
-
-        /// <summary>
         /// Shows the CBH threshold and the pre-treatment profile's value at CBH.
         /// </summary>
         unsafe public int ShowThreshold()

@@ -105,7 +105,8 @@ namespace FC_GUI
         }
 
         /// <summary>
-        /// Lists the retention priority sets in _cbRetPri, keeping the chosen one, else the first.
+        /// Lists the retention priority sets in _cbRetPri, keeping the chosen one. With none chosen
+        /// the trees keep the retention the grid holds.
         /// </summary>
         public int RetPri_List()
         {
@@ -116,8 +117,6 @@ namespace FC_GUI
                     _cbRetPri.Items.Add(Convert.ToString(r.Cells[0].Value));
             if (_cbRetPri.Items.Contains(s))
                 _cbRetPri.SelectedItem = s;
-            else if (_cbRetPri.Items.Count > 0)
-                _cbRetPri.SelectedIndex = 0;
             return _cbRetPri.Items.Count;
         }
 
