@@ -1,73 +1,114 @@
 using System;
+using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
+using FC_GUI;
 using Xunit;
 
-// Issue 10: reports, equation table, help and about.
+// Reports, equation table, help and about (F11, F12, F14).
 public class Issue10Tests
 {
-    static String TmpDir()
-    {
-        String s = Path.Combine(Path.GetTempPath(), "i10-" + Guid.NewGuid().ToString("N"));
-        Directory.CreateDirectory(s);
-        return s;
-    }
+    static double V(String s) { return double.Parse(s, CultureInfo.InvariantCulture); }
 
-    // a table of two species and the coefficient file of their equations
-    static EqTbl EqTbl_Tmp()
+    // The first sample plot with thinning and a broadcast burn, run; the project in a new folder.
+    static Form1 Run()
     {
-        String s_Dir = TmpDir();
-        File.WriteAllLines(Path.Combine(s_Dir, "EqTable.csv"), new[] {
-            "Num,Species,CommonName,HardCon,IncludeHardWood,Eq_Fol,Twig,Bra_1Inch,Bra_3Inch,Bra_3InchPlus,VertDist,CrnCls,CrownArea,MortEq",
-            "1,PSME,Douglas-fir,C,Y,1,2,2,2,2,U,Y,,4",
-            "2,PIPO,ponderosa pine,C,Y,3,4,4,4,,U,Y,,4" });
-        File.WriteAllLines(Path.Combine(s_Dir, "EqCoef.csv"), new[] {
-            "Num,Form,a,b,Reference",
-            "1,lnW=a+b*lnD,-2.9,1.7,\"Brown, J.K. 1978. Weight and density of crowns.\"",
-            "2,lnW=a+b*lnD,-3.1,1.9,Brown 1978 branchwood",
-            "3,lnW=a+b*lnD,-2.7,1.6,Brown 1978 pine foliage",
-            "4,lnW=a+b*lnD,-3.0,1.8,Brown 1978 pine branchwood" });
-        EqTbl eq = new EqTbl();
-        eq.s_UserFolder = s_Dir;
-        return eq;
+        Form1 f = new Form1();
+        String s_Dir = Path.Combine(Path.GetTempPath(), "i10-" + Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(s_Dir);
+        f._txPrjFilNam.Text = Path.Combine(s_Dir, "Prj1.fcp");
+        Assert.Equal(1, f.Plot_Open(Path.Combine(f.s_UserFolder, "SamplePlots.csv"), "STD"));
+        f._cmPlots.SelectedIndex = 0;
+        f._ckThin.Checked = true; f._cbThinning.Text = "Density"; f._txThinCriVal.Text = "40";
+        f._ckBroadBurn.Checked = true; f._txBroBurMoi10hr.Text = "10"; f._txBroBurMoi1kHr.Text = "15";
+        f._txBroBurDufMoi.Text = "40"; f._txBroBurDufDep.Text = "1"; f._txBroBurMosLicPer.Text = "50";
+        f._txBroBurScoHgt.Text = "25";
+        Assert.Equal(1, f.Run_FC_Sub());
+        return f;
     }
 
     [Fact]
-    public void EqTable_LoadsAndClickedCellShowsReference()
+    public void PlotSummary_HoldsTheRunsValues_OnlyCheckedSections()
     {
-        EqTbl eq = EqTbl_Tmp();
-        Assert.Equal(2, eq.LoadGrid() - (eq._dgEqTbl.AllowUserToAddRows ? 1 : 0));
-        Assert.Equal("ponderosa pine", eq._dgEqTbl.Rows[1].Cells["CommonName"].Value);
+        Form1 f = Run();
+        f.clb_wnd._clbSections.SetItemChecked(3, false);          // Slash
+        f.plotSummaryToolStripMenuItem_Click(null, EventArgs.Empty);
+        String[] sr = File.ReadAllLines(Path.Combine(Path.GetDirectoryName(f._txPrjFilNam.Text), "Prj1-Report.txt"));
 
-        eq._dgEqTbl_CellClick(null, new DataGridViewCellEventArgs(eq.Eq_Fol.Index, 0));
-        Assert.Equal("Brown, J.K. 1978. Weight and density of crowns.", eq.Controls["_txReference"].Text);
-        Assert.Contains("PSME", eq._lbSource.Text);
+        Assert.DoesNotContain("== Slash ==", sr);
+        foreach (String s in CLB_Wnd.sr_Sections.Where(s => s != "Slash"))
+            Assert.Contains("== " + s + " ==", sr);
+        Assert.Contains(sr, s => s.StartsWith("Plot ") && s.EndsWith(" PP-01"));
+        Assert.Contains(sr, s => s.StartsWith("Total ") && s.Contains(" " + f.Pre_TotalFuel.Text + " ")
+            && s.EndsWith(" " + f._tx_PostLoadTotal.Text));
+        Assert.Contains(sr, s => s.StartsWith("Density trees/acre") && s.Contains(" " + f._txPreDensity.Text + " ")
+            && s.EndsWith(" " + f._txDensity.Text));
+        Assert.Contains(sr, s => s.StartsWith("Torching index") && s.EndsWith(" " + f._txNx_PosTI.Text));
+        Assert.True(V(f._txPreDensity.Text) > V(f._txDensity.Text));
+    }
 
-        eq.Reference(1, eq.MortEq.Index);
-        Assert.Equal("Brown 1978 pine branchwood", eq.Controls["_txReference"].Text);
-
-        // a header, the ordering number, a code and an empty cell hold no equation
-        foreach (int[] rc in new[] { new[] { -1, 5 }, new[] { 0, 0 }, new[] { 0, 10 }, new[] { 1, 9 } })
+    [Fact]
+    public void EmissionsCsv_RowsAddUpToTotals_DefaultAndExpanded()
+    {
+        Form1 f = Run();
+        String s_FN = Path.Combine(Path.GetDirectoryName(f._txPrjFilNam.Text), "Prj1-Emissions.csv");
+        f.emissionSummarycsvToolStripMenuItem_Click(null, EventArgs.Empty);
+        String[] sr = File.ReadAllLines(s_FN);
+        Assert.Equal("PlotId,Factors,Pollutant,Flaming,Smoldering,Total", sr[0]);
+        Assert.Equal(8, sr.Length);
+        for (int i = 1; i < sr.Length; i++)
         {
-            eq._dgEqTbl_CellClick(null, new DataGridViewCellEventArgs(eq.Eq_Fol.Index, 1));
+            String[] a = sr[i].Split(',');
+            Assert.Equal("PP-01", a[0]);
+            Assert.Equal(V(a[5]), V(a[3]) + V(a[4]), 0.11);        // boxes are rounded to 0.1
+        }
+        Assert.Equal(f.grap_emis._txGEtotCO.Text, sr[5].Split(',')[5]);
+        Assert.True(V(sr[4].Split(',')[5]) > 0);                  // CO2
+
+        // expanded groups: their names in the rows; the text report shows the factors used
+        f._rbEmisExp.Checked = true;
+        f._cbEmDuff.SelectedIndex = f._cbEmDuff.Items.Count - 1;
+        f.Run_FC_Sub();
+        f.emissionSummarycsvToolStripMenuItem_Click(null, EventArgs.Empty);
+        sr = File.ReadAllLines(s_FN);
+        Assert.StartsWith("PlotId,FlamingSmoldering,Duff,CoarseWoody,Pollutant", sr[0]);
+        Assert.Equal(f._cbEmDuff.Text, sr[1].Split(',')[2]);
+        Assert.Equal(V(sr[7].Split(',')[7]), V(sr[7].Split(',')[5]) + V(sr[7].Split(',')[6]), 0.11);
+        f.emissionReportToolStripMenuItem_Click(null, EventArgs.Empty);
+        String s_Rep = File.ReadAllText(Path.ChangeExtension(s_FN, ".txt"));
+        Assert.Contains(f._cbEmDuff.Text, s_Rep);
+        Assert.Contains("Duff Smoldering", s_Rep);
+        Assert.DoesNotContain("Default Flaming", s_Rep);
+    }
+
+    [Fact]
+    public void EquationTable_LoadsAndClickedCellShowsReference_SampleSpeciesReadBack()
+    {
+        Form1 f = new Form1();
+        EqTbl eq = f.eqtbl;
+        f.equationTableToolStripMenuItem_Click(null, EventArgs.Empty);
+        Assert.Equal("PSME", eq._dgEqTbl.Rows[0].Cells["Species"].Value);
+        eq._dgEqTbl_CellClick(null, new DataGridViewCellEventArgs(eq.Eq_Fol.Index, 0));
+        Assert.StartsWith("Douglas-fir foliage", eq.Controls["_txReference"].Text);
+        Assert.Contains("PSME", eq._lbSource.Text);
+        // a header, the ordering number and a code hold no equation
+        foreach (int[] rc in new[] { new[] { -1, 5 }, new[] { 0, 0 }, new[] { 0, eq.VertDist.Index } })
+        {
+            eq.Reference(0, eq.MortEq.Index);
             Assert.NotEqual("", eq.Controls["_txReference"].Text);
             eq.Reference(rc[0], rc[1]);
             Assert.Equal("", eq.Controls["_txReference"].Text);
             Assert.Equal("", eq._lbSource.Text);
         }
-    }
 
-    [Fact]
-    public void SampleSpeciesFile_OneTreeOfEachSpecies()
-    {
-        EqTbl eq = EqTbl_Tmp();
-        String s_FN = Path.Combine(eq.s_UserFolder, EqTbl.s_SamSpe);
-        Assert.Equal(2, eq.SamSpe_Write(s_FN));
-        String[] sr = File.ReadAllLines(s_FN + "-Trees.csv");
-        Assert.Equal("PlotId,TreeNum,Species,DBH,Height,CrownHeight,CrownClass,Status,Snag,TPA,Retention", sr[0]);
-        Assert.Equal(new[] { "PSME", "PIPO" }, sr.Skip(1).Select(s => s.Split(',')[2]));
-        Assert.All(sr.Skip(1), s => Assert.Equal(11, s.Split(',').Length));
+        String s_FN = Path.Combine(f.s_UserFolder, EqTbl.s_SamSpe);
+        int iN = eq.SamSpe_Write(s_FN);
+        Assert.Equal(eq._dgEqTbl.Rows.Cast<DataGridViewRow>().Count(r => !r.IsNewRow), iN);
+        Assert.Equal(1, f.Plot_Open(s_FN, "STD"));
+        f._cmPlots.SelectedIndex = 0;
+        Assert.Equal(iN, f.dataGridView1.Rows.Cast<DataGridViewRow>().Count(r => !r.IsNewRow));
+        Assert.Equal("PIPO", f.dataGridView1.Rows[1].Cells[1].Value);
     }
 
     [Fact]
@@ -82,7 +123,6 @@ public class Issue10Tests
             h.Dispose();
         }
         Assert.StartsWith("%PDF", File.ReadAllText(Path.Combine(Application.StartupPath, "FuelCalc_User_Guide.pdf")));
-        About_Frm a = new About_Frm();
-        Assert.Equal(FC_GUI.Form1.Form_Main_Rev, a._lbRev.Text);
+        Assert.Equal(Form1.Form_Main_Rev, new About_Frm()._lbRev.Text);
     }
 }

@@ -259,26 +259,22 @@ namespace FC_GUI
                 l.Add(Rep_Line(sr_Pollut[i], sr[i, 0], sr[i, 1], sr[i, 2]));
             l.Add("");
             l.Add("Emission factors (lb/ton consumed): " + String.Join(", ", sr_Grp));
-            // the rows of those groups in the emission factor file: Group, Use, Phase, the
-            // pollutants, Source
-            String s_EF = Path.Combine(s_UserFolder, "EmisFac.csv");
-            if (File.Exists(s_EF))
+            // the factor rows of those groups and uses (l_EmisFac: group, use, phase, factors, source)
+            String[] sr_Use = _rbEmisDef.Checked ? new String[] { "Default" } : new String[] { "FlSm", "Duff", "CoWo" };
+            List<String> l_Src = new List<String>();
+            l.Add(Rep_Line("", sr_Pollut));
+            foreach (String[] r in l_EmisFac)
             {
-                String[] sr_Line = File.ReadAllLines(s_EF);
-                List<String> l_Src = new List<String>();
-                for (int i = 0; i < sr_Line.Length; i++)
-                {
-                    String[] sr_F = sr_Line[i].Split(',');
-                    if (sr_F.Length < 11 || (i > 0 && Array.IndexOf(sr_Grp, sr_F[0].Trim()) < 0))
-                        continue;
-                    String[] sr_V = new String[7];
-                    Array.Copy(sr_F, 3, sr_V, 0, 7);
-                    l.Add(Rep_Line(i == 0 ? "" : sr_F[1] + " " + sr_F[2], sr_V));
-                    if (i > 0 && !l_Src.Contains(sr_F[10])) l_Src.Add(sr_F[10]);
-                }
-                foreach (String s in l_Src)
-                    l.Add("Source: " + s);
+                int k = Array.IndexOf(sr_Use, r[1]);
+                if (k < 0 || sr_Grp[k] != r[0])
+                    continue;
+                String[] sr_V = new String[sr_Pollut.Length];
+                Array.Copy(r, 3, sr_V, 0, sr_V.Length);
+                l.Add(Rep_Line(r[1] + " " + r[2], sr_V));
+                if (!l_Src.Contains(r[10])) l_Src.Add(r[10]);
             }
+            foreach (String s in l_Src)
+                l.Add("Source: " + s);
             l.Add("Emissions from pile and crown fuels are not estimated.");
             File.WriteAllLines(s_FN, l.ToArray());
             return 1;
