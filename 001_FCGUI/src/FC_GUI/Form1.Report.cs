@@ -188,8 +188,8 @@ namespace FC_GUI
                         l.Add(Rep_Line("Canopy base height ft", _txPreCBH.Text, _txCBH.Text));
                         l.Add(Rep_Line("Stand height ft", _txPreStdHgt.Text, _txStdHgt.Text));
                         l.Add(Rep_Line("Canopy cover %", _txPreCanCov.Text, _txCanCov.Text));
-                        l.Add(Rep_Line("Available fuel tons/acre", _txPre_AvailFuel.Text, _txAvailFuel.Text));
-                        l.Add(Rep_Line("Fuel bed bulk density", _tx_BulkDensity_Pre.Text, _tx_BulkDensity_Post.Text));
+                        l.Add(Rep_Line("Canopy fuel tons/acre", _txPre_AvailFuel.Text, _txAvailFuel.Text));
+                        l.Add(Rep_Line("Fuel bed bulk dens. kg/m3", _tx_BulkDensity_Pre.Text, _tx_BulkDensity_Post.Text));
                         break;
                     case 7:
                         l.Add(Rep_Line("", "Standing", "Harvested"));
