@@ -94,14 +94,7 @@ namespace FC_GUI
         /// </summary>
         public int Treat_List()
         {
-            String s = _cbTreatment.Text;
-            _cbTreatment.Items.Clear();
-            foreach (DataGridViewRow r in opttt._dgvTreat.Rows)
-                if (!r.IsNewRow)
-                    _cbTreatment.Items.Add(Convert.ToString(r.Cells[0].Value));
-            if (_cbTreatment.Items.Contains(s))
-                _cbTreatment.SelectedItem = s;
-            return _cbTreatment.Items.Count;
+            return Combo_FromGrid(_cbTreatment, opttt._dgvTreat);
         }
 
         /// <summary>
@@ -110,14 +103,22 @@ namespace FC_GUI
         /// </summary>
         public int RetPri_List()
         {
-            String s = _cbRetPri.Text;
-            _cbRetPri.Items.Clear();
-            foreach (DataGridViewRow r in opttt._dgvRetPri.Rows)
+            return Combo_FromGrid(_cbRetPri, opttt._dgvRetPri);
+        }
+
+        /// <summary>
+        /// Puts the names of the grid's rows (column 0) in the combo, keeping the chosen one.
+        /// </summary>
+        public int Combo_FromGrid(ComboBox cb, DataGridView dg)
+        {
+            String s = cb.Text;
+            cb.Items.Clear();
+            foreach (DataGridViewRow r in dg.Rows)
                 if (!r.IsNewRow)
-                    _cbRetPri.Items.Add(Convert.ToString(r.Cells[0].Value));
-            if (_cbRetPri.Items.Contains(s))
-                _cbRetPri.SelectedItem = s;
-            return _cbRetPri.Items.Count;
+                    cb.Items.Add(Convert.ToString(r.Cells[0].Value));
+            if (cb.Items.Contains(s))
+                cb.SelectedItem = s;
+            return cb.Items.Count;
         }
 
         /// <summary>
