@@ -46,6 +46,7 @@ namespace FC_GUI
             rps._cbSpeGrp = opttt._cbSpeGrp;
 
             srf.strata = strata;
+            srf.form1 = this;
             srf._dgStrata = strata._dgStrata;
             srf.nex_frm = nex_frm;
             srf._btRefresh = _bt_SumRepUpdate;
