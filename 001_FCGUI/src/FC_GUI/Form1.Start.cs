@@ -51,6 +51,7 @@ namespace FC_GUI
             opttt.Init();
 
             srf.strata = strata;
+            srf.form1 = this;
             srf._dgStrata = strata._dgStrata;
             srf.nex_frm = nex_frm;
             srf._btRefresh = _bt_SumRepUpdate;
