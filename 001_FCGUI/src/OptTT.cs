@@ -463,10 +463,7 @@ public partial class OptTT : Form
 
     public void _btReport_Click(object sender, EventArgs e)
     {
-        Help_Form Hx = new Help_Form();
-        Hx.richTextBox1.LoadFile(Report_Write(), RichTextBoxStreamType.PlainText);
-        Hx.Text = "FuelCalc - Options Report";
-        Hx.Show();
+        form1.Rep_Show(Report_Write());
     }
 
     /// <summary>

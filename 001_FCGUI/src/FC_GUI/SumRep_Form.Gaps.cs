@@ -213,7 +213,7 @@ namespace FC_GUI
         }
 
         /// <summary>
-        /// Opens the error file with the system's viewer; the batch window stays usable.
+        /// Shows the error file in a help window; the batch window stays usable.
         /// </summary>
         public void _bt_ErrFilOpen_Click(object sender, System.EventArgs e)
         {
@@ -222,7 +222,7 @@ namespace FC_GUI
                 MessageBox.Show("No error file " + _txErrFN.Text + " yet - run the batch first.", "FuelCalc");
                 return;
             }
-            System.Diagnostics.Process.Start(_txErrFN.Text);
+            form1.Rep_Show(_txErrFN.Text);
         }
 
         public void SumRep_Form_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e) { Hide(); e.Cancel = true; }
