@@ -81,20 +81,8 @@ public unsafe partial class Grap_Emis
     /// </summary>
     public void printToolStripMenuItem_Click(object sender, System.EventArgs e)
     {
-        if (sender == printToolStripMenuItem)
-            _chGrap_Emis.Printing.Print(true);
-        else if (sender == printPreviewToolStripMenuItem)
-            _chGrap_Emis.Printing.PrintPreview();
-        else if (sender == printPageSetupToolStripMenuItem)
-            _chGrap_Emis.Printing.PageSetup();
-        else if (sender == saveToFileToolStripMenuItem)
-            _chGrap_Emis.SaveImage(Path.Combine(s_PltPth ?? "", "FuelCalc-Emissions.png"), ChartImageFormat.Png);
-        else if (sender == saveToClipboardToolStripMenuItem)
-        {
-            Bitmap bm = new Bitmap(_chGrap_Emis.Width, _chGrap_Emis.Height);
-            _chGrap_Emis.DrawToBitmap(bm, new Rectangle(0, 0, bm.Width, bm.Height));
-            Clipboard.SetImage(bm);
-        }
+        int i_Cmd = Array.IndexOf(new object[] { printToolStripMenuItem, printPreviewToolStripMenuItem, printPageSetupToolStripMenuItem, saveToFileToolStripMenuItem, saveToClipboardToolStripMenuItem }, sender);
+        Module1.Chart_Print(_chGrap_Emis, i_Cmd, Path.Combine(s_PltPth ?? "", "FuelCalc-Emissions.png"));
     }
 }
 

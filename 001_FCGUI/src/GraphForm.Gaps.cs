@@ -1,3 +1,4 @@
+using System;
 using System.Drawing;
 using System.Windows.Forms;
 using System.Windows.Forms.DataVisualization.Charting;
@@ -38,21 +39,37 @@ public partial class GraphForm
         else if (s_PrintGraph == "CoarseFuel") ch = _chFuels1kHr;
         else if (s_PrintGraph == "StandWatch") ch = _chStandWatch;
         if (ch == null) return;
-        if (sender == Print) ch.Printing.Print(true);
-        else if (sender == PrintPreview) ch.Printing.PrintPreview();
-        else if (sender == PrintPageSetup) ch.Printing.PageSetup();
-        else if (sender == saveToolStripMenuItem)
+        int i_Cmd = System.Array.IndexOf(new object[] { Print, PrintPreview, PrintPageSetup, saveToolStripMenuItem, saveToClipboardToolStripMenuItem }, sender);
+        Module1.Chart_Print(ch, i_Cmd, null);
+    }
+}
+
+public static unsafe partial class Module1
+{
+    /// <summary>
+    /// A chart menu command: 0 print, 1 preview, 2 page setup, 3 save as PNG to s_FN (null: a
+    /// save dialog asks), 4 copy to the clipboard.
+    /// </summary>
+    public static int Chart_Print(Chart ch, int i_Cmd, String s_FN)
+    {
+        if (i_Cmd == 3 && s_FN == null)
         {
             SaveFileDialog sfd = new SaveFileDialog();
             sfd.Filter = "PNG image (*.png)|*.png";
-            sfd.FileName = s_PrintGraph + ".png";
-            if (sfd.ShowDialog() == DialogResult.OK) ch.SaveImage(sfd.FileName, ChartImageFormat.Png);
+            sfd.FileName = ch.Name + ".png";
+            if (sfd.ShowDialog() != DialogResult.OK) return 0;
+            s_FN = sfd.FileName;
         }
-        else if (sender == saveToClipboardToolStripMenuItem)
+        if (i_Cmd == 0) ch.Printing.Print(true);
+        else if (i_Cmd == 1) ch.Printing.PrintPreview();
+        else if (i_Cmd == 2) ch.Printing.PageSetup();
+        else if (i_Cmd == 3) ch.SaveImage(s_FN, ChartImageFormat.Png);
+        else if (i_Cmd == 4)
         {
             Bitmap bm = new Bitmap(ch.Width, ch.Height);
-            ch.DrawToBitmap(bm, new Rectangle(0, 0, ch.Width, ch.Height));
+            ch.DrawToBitmap(bm, new Rectangle(0, 0, bm.Width, bm.Height));
             Clipboard.SetImage(bm);
         }
+        return 1;
     }
 }

@@ -567,6 +567,7 @@ namespace FC_GUI
 			this._cmenuGraph.Items.AddRange(new ToolStripItem[] {
 				this.Print, this.PrintPreview, this.PrintPageSetup, this.toolStripMenuItem1, this.saveToClipboardToolStripMenuItem});
 			this._cmenuGraph.Name = "_cmenuGraph";
+			this._cmenuGraph.ItemClicked += new ToolStripItemClickedEventHandler(this._cmenuGraph_ItemClicked);
 			// Print
 			this.Print.Name = "Print";
 			this.Print.Text = "Print...";

@@ -255,5 +255,13 @@ namespace FC_GUI
                 + f_At.ToString("F4") + " kg/m3", "FuelCalc");
             return 1;
         }
+
+        /// <summary>
+        /// The CBD chart's context menu: print, preview, page setup, save as PNG, clipboard.
+        /// </summary>
+        public void _cmenuGraph_ItemClicked(object sender, ToolStripItemClickedEventArgs e)
+        {
+            Module1.Chart_Print(_chCBD, _cmenuGraph.Items.IndexOf(e.ClickedItem), null);
+        }
     }
 }
