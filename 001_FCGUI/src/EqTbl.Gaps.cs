@@ -97,12 +97,12 @@ public partial class EqTbl
     /// </summary>
     public int SamSpe_Write(String s_FN)
     {
-        File.WriteAllLines(s_FN, new String[] { "PlotId," + String.Join(",", FC_GUI.Form1.s_PltHea),
+        File.WriteAllLines(s_FN, new String[] { FC_GUI.Form1.s_PltFileHea,
             "Sample" + new String(',', FC_GUI.Form1.s_PltHea.Length).Replace(",", ",0") });
         if (_dgEqTbl.Rows.Count <= 1)
             LoadGrid();
         List<String> l = new List<String>();
-        l.Add("PlotId,TreeNum,Species,DBH,Height,CrownHeight,CrownClass,Status,Snag,TPA,Retention");
+        l.Add(FC_GUI.Form1.s_TreFileHea);
         foreach (DataGridViewRow r in _dgEqTbl.Rows)
         {
             String s_Spe = Convert.ToString(r.Cells[Species.Index].Value);

@@ -95,8 +95,8 @@ public partial class FM_Form
             _cbRegId.Text, _cbProjectId.Text);
         StreamWriter sw_Plt = new StreamWriter(s_PlotFile);
         StreamWriter sw_Tre = new StreamWriter(s_PlotFile + "-Trees.csv");
-        sw_Plt.WriteLine("PlotId,Litter,1Hr,10Hr,100Hr,Snd1,Snd2,Snd3,Snd4,Snd5,Rot1,Rot2,Rot3,Rot4,Rot5,Duff,Grass,Shrub,Lichen,Moss,Pile");
-        sw_Tre.WriteLine("PlotId,TreeNum,Species,DBH,Height,CrownHeight,CrownClass,Status,Snag,TPA,Retention");
+        sw_Plt.WriteLine(FC_GUI.Form1.s_PltFileHea);
+        sw_Tre.WriteLine(FC_GUI.Form1.s_TreFileHea);
         foreach (Object[] p in l_Plt)
         {
             String s_Id = Convert.ToString(p[0]);

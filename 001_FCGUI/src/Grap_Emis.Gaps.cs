@@ -40,13 +40,23 @@ public unsafe partial class Grap_Emis
     }
 
     /// <summary>
+    /// The flaming [0], smoldering [1] and total [2] boxes, each in Module1.iE_* order.
+    /// </summary>
+    public TextBox[][] Emi_Boxes()
+    {
+        return new TextBox[][] {
+            new TextBox[] { _txGEflPM25, _txGEflPM10, _txGEflCH4, _txGEflCO2, _txGEflCO, _txGEflNOX, _txGEflSO2 },
+            new TextBox[] { _txGEsmPM25, _txGEsmPM10, _txGEsmCH4, _txGEsmCO2, _txGEsmCO, _txGEsmNOX, _txGEsmSO2 },
+            new TextBox[] { _txGEtotPM25, _txGEtotPM10, _txGEtotCH4, _txGEtotCO2, _txGEtotCO, _txGEtotNOX, _txGEtotSO2 } };
+    }
+
+    /// <summary>
     /// Flaming, smoldering and total boxes, lb/acre.
     /// </summary>
     public int SetEmiTot(FuelCalc* FC)
     {
-        TextBox[] tx_Fl = { _txGEflPM25, _txGEflPM10, _txGEflCH4, _txGEflCO2, _txGEflCO, _txGEflNOX, _txGEflSO2 };
-        TextBox[] tx_Sm = { _txGEsmPM25, _txGEsmPM10, _txGEsmCH4, _txGEsmCO2, _txGEsmCO, _txGEsmNOX, _txGEsmSO2 };
-        TextBox[] tx_To = { _txGEtotPM25, _txGEtotPM10, _txGEtotCH4, _txGEtotCO2, _txGEtotCO, _txGEtotNOX, _txGEtotSO2 };
+        TextBox[][] tx = Emi_Boxes();
+        TextBox[] tx_Fl = tx[0], tx_Sm = tx[1], tx_To = tx[2];
         for (int j = 0; j < Module1.N_EMIS; j++)
         {
             tx_Fl[j].Text = FC->fr_EmiFla[j].ToString("0.0");

@@ -19,6 +19,9 @@ namespace FC_GUI
             "Duff", "Grass", "Shrub", "Lichen", "Moss", "Pile" };
         public static readonly String[] s_TreHea = { "TreeNum", "Species", "DBH", "Height",
             "CrownHeight", "CrownClass", "Status", "Snag", "TPA", "Retention", "NumThined", "Killed" };
+        // the header rows of a plot file and of its tree file
+        public static readonly String s_PltFileHea = "PlotId," + String.Join(",", s_PltHea);
+        public static readonly String s_TreFileHea = "PlotId," + String.Join(",", s_TreHea, 0, 10);
         public static readonly String[] s_TreDes = { "Tree record number", "Species code",
             "Diameter breast height (in)", "Height (ft)", "Crown base height (ft)",
             "Crown class D C I S O E N", "Status H healthy else other", "Snag code", "Trees per acre",

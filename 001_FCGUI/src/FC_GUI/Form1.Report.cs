@@ -83,24 +83,13 @@ namespace FC_GUI
         /// </summary>
         public int Rep_StreamWrite(String s_FN)
         {
-            String[] sr_Comp = { "Litter", "1 Hr", "10 Hr", "100 Hr", "Sound 3-6", "Sound 6-9", "Sound 9-20",
-                "Sound 20+", "Sound 35+", "Rotten 3-6", "Rotten 6-9", "Rotten 9-20", "Rotten 20+", "Rotten 35+",
+            // sound and rotten classes 3-6, 6-9, 9-12, 12-20 and 20+ in
+            String[] sr_Comp = { "Litter", "1 Hr", "10 Hr", "100 Hr", "Sound 3-6", "Sound 6-9", "Sound 9-12",
+                "Sound 12-20", "Sound 20+", "Rotten 3-6", "Rotten 6-9", "Rotten 9-12", "Rotten 12-20", "Rotten 20+",
                 "Duff", "Grass", "Shrub", "Lichen", "Moss" };
-            // boxes per component, in Module1.iL_* order; null where the window has no box
-            TextBox[] ar_Pre = { Pre_Litter, Pre_1Hr, Pre_10Hr, Pre_100Hr, Pre_Snd1, Pre_Snd2, Pre_Snd3, Pre_Snd4,
-                Pre_Snd5, Pre_Rot1, Pre_Rot2, Pre_Rot3, Pre_Rot4, Pre_Rot5, Pre_Duff, Pre_Grass, Pre_Shrub, Pre_Lichen, Pre_Moss };
-            TextBox[] ar_Post = { _txAGFLitter, _txAGF1Hr, _txAGF10Hr, _txAGF100Hr, _txAGFSC1snd, _txAGFSC2snd,
-                _txAGFSC3snd, _txAGFSC4snd, _txAGFSC5snd, _txAGFSC1rot, _txAGFSC2rot, _txAGFSC3rot, _txAGFSC4rot,
-                _txAGFSC5rot, _txAGFDuff, _txAGFGrass, _txAGFShrub, _txAGFLichen, _txAGFMoss };
-            TextBox[] ar_Con = { _txBBCLitter, _txBBC1Hr, _txBBC10Hr, _txBBC100Hr, _txBBCSC1snd, _txBBCSC2snd,
-                _txBBCSC3snd, _txBBCSC4snd, _txBBCSC5snd, _txBBCSC1rot, _txBBCSC2rot, _txBBCSC3rot, _txBBCSC4rot,
-                _txBBCSC5rot, _txBBCDuff, _txBBCGrass, _txBBCShrub, _txBBCLichen, _txBBCMoss };
-            TextBox[] ar_Pile = { _txPileLitter, _txPile1Hr, _txPile10Hr, _txPile100Hr, _txPileSnd_1, _txPileSnd_2,
-                _txPileSnd_3, _txPileSnd_4, _txPileSnd_5, _txPileRot_1, _txPileRot_2, _txPileRot_3, _txPileRot_4,
-                _txPileRot_5 };
-            TextBox[] ar_Thin = { _txThinSlashLitter, _txThinSlash1Hr, _txThinSlash10Hr, _txThinSlash100Hr,
-                _txThinSlashSC1, _txThinSlashSC2, _txThinSlashSC3, _txThinSlashSC4, _txThinSlashSC5 };
-            TextBox[] ar_Prun = { _txPrunSlashLitter, _txPrunSlash1Hr, _txPrunSlash10Hr, _txPrunSlash100Hr };
+            // boxes per component, in Module1.iL_* order
+            TextBox[][] ar = Run_LoadBoxes();
+            TextBox[] ar_Pre = Plt_PreBoxes(), ar_Thin = ar[0], ar_Prun = ar[1], ar_Pile = ar[2], ar_Con = ar[3], ar_Post = ar[4];
 
             List<String> l = new List<String>();
             l.Add("FuelCalc " + Form_Main_Rev + " - Plot Summary");
@@ -220,18 +209,11 @@ namespace FC_GUI
         /// </summary>
         public String[,] Rep_EmiValues()
         {
-            TextBox[,] ar = {
-                { grap_emis._txGEflPM25, grap_emis._txGEsmPM25, grap_emis._txGEtotPM25 },
-                { grap_emis._txGEflPM10, grap_emis._txGEsmPM10, grap_emis._txGEtotPM10 },
-                { grap_emis._txGEflCH4, grap_emis._txGEsmCH4, grap_emis._txGEtotCH4 },
-                { grap_emis._txGEflCO2, grap_emis._txGEsmCO2, grap_emis._txGEtotCO2 },
-                { grap_emis._txGEflCO, grap_emis._txGEsmCO, grap_emis._txGEtotCO },
-                { grap_emis._txGEflNOX, grap_emis._txGEsmNOX, grap_emis._txGEtotNOX },
-                { grap_emis._txGEflSO2, grap_emis._txGEsmSO2, grap_emis._txGEtotSO2 } };
+            TextBox[][] ar = grap_emis.Emi_Boxes();
             String[,] sr = new String[sr_Pollut.Length, 3];
             for (int i = 0; i < sr_Pollut.Length; i++)
                 for (int j = 0; j < 3; j++)
-                    sr[i, j] = ar[i, j].Text;
+                    sr[i, j] = ar[j][i].Text;
             return sr;
         }
 

@@ -12,9 +12,7 @@ namespace FC_GUI
         /// </summary>
         public TextBox[] Run_InputBoxes()
         {
-            TextBox[] tr_Pre = { Pre_Litter, Pre_1Hr, Pre_10Hr, Pre_100Hr, Pre_Snd1, Pre_Snd2, Pre_Snd3, Pre_Snd4, Pre_Snd5,
-                Pre_Rot1, Pre_Rot2, Pre_Rot3, Pre_Rot4, Pre_Rot5, Pre_Duff, Pre_Grass, Pre_Shrub, Pre_Lichen, Pre_Moss, Pre_Pile };
-            System.Collections.Generic.List<TextBox> l = new System.Collections.Generic.List<TextBox>(tr_Pre);
+            System.Collections.Generic.List<TextBox> l = new System.Collections.Generic.List<TextBox>(Plt_PreBoxes());
             if (_ckThin.Checked)
                 l.AddRange(new TextBox[] { _txThinCriVal, _txThinCutEff, _txThinMinCutDia, _txThinMaxCutDia, _txThinSubMerch, _txThinLogTopDiam, _txThinYardLoss });
             if (_ckPrune.Checked)
@@ -73,8 +71,7 @@ namespace FC_GUI
             if (FC != null) Module1.cwn(FC, 1u);
             FC = Module1.FuelCalc_New();
 
-            TextBox[] tr_Pre = { Pre_Litter, Pre_1Hr, Pre_10Hr, Pre_100Hr, Pre_Snd1, Pre_Snd2, Pre_Snd3, Pre_Snd4, Pre_Snd5,
-                Pre_Rot1, Pre_Rot2, Pre_Rot3, Pre_Rot4, Pre_Rot5, Pre_Duff, Pre_Grass, Pre_Shrub, Pre_Lichen, Pre_Moss };
+            TextBox[] tr_Pre = Plt_PreBoxes();
             for (int c = 0; c < Module1.N_LOAD; c++) FC->fr_Pre[c] = Run_Num(tr_Pre[c].Text);
             FC->f_PrePile = Run_Num(Pre_Pile.Text);
             FC->iS_IncludeDead = _cbIncludeDead.Checked ? 1 : 0;
@@ -138,19 +135,30 @@ namespace FC_GUI
         }
 
         /// <summary>
+        /// The load result boxes by component (Module1.iL_* order, shorter where the window has
+        /// fewer): [0] thinning slash, [1] pruning slash, [2] to pile, [3] consumed, [4] post.
+        /// </summary>
+        public TextBox[][] Run_LoadBoxes()
+        {
+            return new TextBox[][] {
+                new TextBox[] { _txThinSlashLitter, _txThinSlash1Hr, _txThinSlash10Hr, _txThinSlash100Hr, _txThinSlashSC1, _txThinSlashSC2, _txThinSlashSC3, _txThinSlashSC4, _txThinSlashSC5 },
+                new TextBox[] { _txPrunSlashLitter, _txPrunSlash1Hr, _txPrunSlash10Hr, _txPrunSlash100Hr },
+                new TextBox[] { _txPileLitter, _txPile1Hr, _txPile10Hr, _txPile100Hr, _txPileSnd_1, _txPileSnd_2, _txPileSnd_3, _txPileSnd_4, _txPileSnd_5,
+                    _txPileRot_1, _txPileRot_2, _txPileRot_3, _txPileRot_4, _txPileRot_5 },
+                new TextBox[] { _txBBCLitter, _txBBC1Hr, _txBBC10Hr, _txBBC100Hr, _txBBCSC1snd, _txBBCSC2snd, _txBBCSC3snd, _txBBCSC4snd, _txBBCSC5snd,
+                    _txBBCSC1rot, _txBBCSC2rot, _txBBCSC3rot, _txBBCSC4rot, _txBBCSC5rot, _txBBCDuff, _txBBCGrass, _txBBCShrub, _txBBCLichen, _txBBCMoss },
+                new TextBox[] { _txAGFLitter, _txAGF1Hr, _txAGF10Hr, _txAGF100Hr, _txAGFSC1snd, _txAGFSC2snd, _txAGFSC3snd, _txAGFSC4snd, _txAGFSC5snd,
+                    _txAGFSC1rot, _txAGFSC2rot, _txAGFSC3rot, _txAGFSC4rot, _txAGFSC5rot, _txAGFDuff, _txAGFGrass, _txAGFShrub, _txAGFLichen, _txAGFMoss } };
+        }
+
+        /// <summary>
         /// Writes FC's results into the main window's boxes, the tree grid and the CBD profile.
         /// </summary>
         unsafe public void Run_Show()
         {
             String s_F = "F" + (int)_nupSlashPercision.Value;
-            TextBox[] tr_Thin = { _txThinSlashLitter, _txThinSlash1Hr, _txThinSlash10Hr, _txThinSlash100Hr, _txThinSlashSC1, _txThinSlashSC2, _txThinSlashSC3, _txThinSlashSC4, _txThinSlashSC5 };
-            TextBox[] tr_Prun = { _txPrunSlashLitter, _txPrunSlash1Hr, _txPrunSlash10Hr, _txPrunSlash100Hr };
-            TextBox[] tr_Pile = { _txPileLitter, _txPile1Hr, _txPile10Hr, _txPile100Hr, _txPileSnd_1, _txPileSnd_2, _txPileSnd_3, _txPileSnd_4, _txPileSnd_5,
-                _txPileRot_1, _txPileRot_2, _txPileRot_3, _txPileRot_4, _txPileRot_5 };
-            TextBox[] tr_BBC = { _txBBCLitter, _txBBC1Hr, _txBBC10Hr, _txBBC100Hr, _txBBCSC1snd, _txBBCSC2snd, _txBBCSC3snd, _txBBCSC4snd, _txBBCSC5snd,
-                _txBBCSC1rot, _txBBCSC2rot, _txBBCSC3rot, _txBBCSC4rot, _txBBCSC5rot, _txBBCDuff, _txBBCGrass, _txBBCShrub, _txBBCLichen, _txBBCMoss };
-            TextBox[] tr_AGF = { _txAGFLitter, _txAGF1Hr, _txAGF10Hr, _txAGF100Hr, _txAGFSC1snd, _txAGFSC2snd, _txAGFSC3snd, _txAGFSC4snd, _txAGFSC5snd,
-                _txAGFSC1rot, _txAGFSC2rot, _txAGFSC3rot, _txAGFSC4rot, _txAGFSC5rot, _txAGFDuff, _txAGFGrass, _txAGFShrub, _txAGFLichen, _txAGFMoss };
+            TextBox[][] tr = Run_LoadBoxes();
+            TextBox[] tr_Thin = tr[0], tr_Prun = tr[1], tr_Pile = tr[2], tr_BBC = tr[3], tr_AGF = tr[4];
             float f_Pre = 0f, f_Slash = 0f, f_Con = 0f, f_Post = 0f, f_Piled = 0f;
             for (int c = 0; c < Module1.N_LOAD; c++)
             {
