@@ -297,16 +297,9 @@ namespace FC_GUI
         /// </summary>
         public void newProjectToolStripMenuItem_Click(object sender, System.EventArgs e)
         {
-            Stack<Control> st = new Stack<Control>();
-            st.Push(this);
-            while (st.Count > 0)
-            {
-                Control c = st.Pop();
-                foreach (Control cc in c.Controls)
-                    st.Push(cc);
+            foreach (Control c in All_Controls())
                 if (c is TextBox && c != _txHelpWnd && c != _txPltFilNam)
                     c.Text = "";
-            }
             dataGridView1.Rows.Clear();
             _cmPlots.SelectedIndex = -1;
         }

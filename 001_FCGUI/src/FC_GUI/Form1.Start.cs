@@ -79,10 +79,9 @@ namespace FC_GUI
         }
 
         /// <summary>
-        /// The input controls a project keeps: text and combo boxes, check and radio buttons and the
-        /// slash precision, by name, in the window's order.
+        /// Every control inside the window, in the window's order.
         /// </summary>
-        public List<Control> Prj_Controls()
+        public List<Control> All_Controls()
         {
             List<Control> l = new List<Control>();
             Stack<Control> st = new Stack<Control>();
@@ -92,7 +91,22 @@ namespace FC_GUI
                 Control c = st.Pop();
                 for (int i = c.Controls.Count - 1; i >= 0; i--)
                     st.Push(c.Controls[i]);
-                if (c == this || c.Name == "" || c == _txHelpWnd || c == _txPrjFilNam)
+                if (c != this)
+                    l.Add(c);
+            }
+            return l;
+        }
+
+        /// <summary>
+        /// The input controls a project keeps: text and combo boxes, check and radio buttons and the
+        /// slash precision, by name, in the window's order.
+        /// </summary>
+        public List<Control> Prj_Controls()
+        {
+            List<Control> l = new List<Control>();
+            foreach (Control c in All_Controls())
+            {
+                if (c.Name == "" || c == _txHelpWnd || c == _txPrjFilNam)
                     continue;
                 if ((c is TextBox && !((TextBox)c).ReadOnly) || c is ComboBox || c is CheckBox
                     || c is RadioButton || c is NumericUpDown)
@@ -102,18 +116,34 @@ namespace FC_GUI
         }
 
         /// <summary>
+        /// An input control's value as text: "1"/"0" for check and radio buttons, else its text.
+        /// </summary>
+        public static String Ctl_Get(Control c)
+        {
+            if (c is CheckBox) return ((CheckBox)c).Checked ? "1" : "0";
+            if (c is RadioButton) return ((RadioButton)c).Checked ? "1" : "0";
+            return c.Text;
+        }
+
+        /// <summary>
+        /// Sets an input control from the text Ctl_Get gives.
+        /// </summary>
+        public static void Ctl_Set(Control c, String s)
+        {
+            if (c is CheckBox) ((CheckBox)c).Checked = s == "1";
+            else if (c is RadioButton) ((RadioButton)c).Checked = s == "1";
+            else if (c is NumericUpDown) ((NumericUpDown)c).Value = Convert.ToDecimal(s);
+            else c.Text = s;
+        }
+
+        /// <summary>
         /// Writes the inputs as Name=value lines, then the tree grid's input cells as Tree=... lines.
         /// </summary>
         public int Prj_Write(String s_FN, Dictionary<String, String> d_Extra)
         {
             List<String> l = new List<String>();
             foreach (Control c in Prj_Controls())
-            {
-                String s = c.Text;
-                if (c is CheckBox) s = ((CheckBox)c).Checked ? "1" : "0";
-                if (c is RadioButton) s = ((RadioButton)c).Checked ? "1" : "0";
-                l.Add(c.Name + "=" + s);
-            }
+                l.Add(c.Name + "=" + Ctl_Get(c));
             foreach (DataGridViewRow r in dataGridView1.Rows)
             {
                 if (r.IsNewRow) continue;
@@ -150,11 +180,8 @@ namespace FC_GUI
             foreach (Control c in Prj_Controls())
             {
                 String s;
-                if (!d.TryGetValue(c.Name, out s)) continue;
-                if (c is CheckBox) ((CheckBox)c).Checked = s == "1";
-                else if (c is RadioButton) ((RadioButton)c).Checked = s == "1";
-                else if (c is NumericUpDown) ((NumericUpDown)c).Value = Convert.ToDecimal(s);
-                else c.Text = s;
+                if (d.TryGetValue(c.Name, out s))
+                    Ctl_Set(c, s);
             }
             dataGridView1.Rows.Clear();
             foreach (String s_Tree in l_Trees)

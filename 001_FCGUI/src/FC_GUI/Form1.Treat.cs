@@ -57,7 +57,7 @@ namespace FC_GUI
                 r = dg.Rows[dg.Rows.Add()];
             r.Cells[0].Value = s_Name;
             foreach (Control c in Treat_Controls())
-                r.Cells[c.Name].Value = c is CheckBox ? (((CheckBox)c).Checked ? "1" : "0") : c.Text;
+                r.Cells[c.Name].Value = Ctl_Get(c);
             opttt.b_Loading = false;
             opttt.Treat_Save();
             Treat_List();
@@ -80,9 +80,8 @@ namespace FC_GUI
                 foreach (Control c in l)
                 {
                     Object o = r.Cells[c.Name].Value;
-                    if (o == null) continue;
-                    if (c is CheckBox) ((CheckBox)c).Checked = o.ToString() == "1";
-                    else c.Text = o.ToString();
+                    if (o != null)
+                        Ctl_Set(c, o.ToString());
                 }
                 return 1;
             }
