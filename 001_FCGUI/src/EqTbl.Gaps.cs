@@ -36,17 +36,7 @@ public partial class EqTbl
         _dgEqTbl.Rows.Clear();
         if (!File.Exists(s_FN))
             return 0;
-        String[] sr_Line = File.ReadAllLines(s_FN);
-        String[] sr_Head = CSV_Split(sr_Line[0]);
-        for (int i = 1; i < sr_Line.Length; i++)
-        {
-            if (sr_Line[i].Trim() == "") continue;
-            String[] sr = CSV_Split(sr_Line[i]);
-            DataGridViewRow r = _dgEqTbl.Rows[_dgEqTbl.Rows.Add()];
-            for (int j = 0; j < sr.Length && j < sr_Head.Length; j++)
-                if (_dgEqTbl.Columns.Contains(sr_Head[j]))
-                    r.Cells[sr_Head[j]].Value = sr[j];
-        }
+        Module1.Grid_FromCsv(_dgEqTbl, s_FN);
         return _dgEqTbl.Rows.Count;
     }
 
@@ -111,5 +101,30 @@ public partial class EqTbl
         }
         File.WriteAllLines(s_FN + "-Trees.csv", l.ToArray());
         return l.Count - 1;
+    }
+}
+
+public static unsafe partial class Module1
+{
+    /// <summary>
+    /// Adds a grid row for each line of a CSV file after its header, whose names pick the
+    /// columns (unknown names are passed over). Returns the count of rows added.
+    /// </summary>
+    public static int Grid_FromCsv(DataGridView dg, String s_FN)
+    {
+        String[] sr_Line = File.ReadAllLines(s_FN);
+        String[] sr_Head = EqTbl.CSV_Split(sr_Line[0]);
+        int iN = 0;
+        for (int i = 1; i < sr_Line.Length; i++)
+        {
+            if (sr_Line[i].Trim() == "") continue;
+            String[] sr = EqTbl.CSV_Split(sr_Line[i]);
+            DataGridViewRow r = dg.Rows[dg.Rows.Add()];
+            for (int j = 0; j < sr.Length && j < sr_Head.Length; j++)
+                if (dg.Columns.Contains(sr_Head[j]))
+                    r.Cells[sr_Head[j]].Value = sr[j];
+            iN++;
+        }
+        return iN;
     }
 }

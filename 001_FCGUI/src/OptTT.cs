@@ -281,20 +281,9 @@ public partial class OptTT : Form
     {
         if (!File.Exists(s_FN))
             return 0;
-        string[] s_Lines = File.ReadAllLines(s_FN);
-        string[] s_Hea = s_Lines[0].Split(',');
         b_Loading = true;
         dg.Rows.Clear();
-        for (int i = 1; i < s_Lines.Length; i++)
-        {
-            if (s_Lines[i].Trim() == "")
-                continue;
-            string[] s = s_Lines[i].Split(',');
-            int r = dg.Rows.Add();
-            for (int j = 0; j < s_Hea.Length && j < s.Length; j++)
-                if (dg.Columns.Contains(s_Hea[j]))
-                    dg.Rows[r].Cells[s_Hea[j]].Value = s[j];
-        }
+        Module1.Grid_FromCsv(dg, s_FN);
         b_Loading = false;
         return dg.RowCount - 1;
     }
