@@ -95,7 +95,25 @@ public class Issue8Tests
         Assert.Equal("", g._txPrjFilNam.Text);
         Assert.Equal(3, g.Plot_Count());
         Assert.Equal(0, g.dataGridView1.Rows.Count - (g.dataGridView1.AllowUserToAddRows ? 1 : 0));
-        f.Dispose(); g.Dispose();
+
+        // New keeps a number in the slash decimals: save as, open and the next start read it back.
+        string s_FN2 = Path.Combine(Path.GetDirectoryName(s_FN), "p2.fcp");
+        Assert.Equal(1, g.Prj_Save(s_FN2));
+        Assert.Contains("_nupSlashPercision=2", File.ReadAllLines(s_FN2));
+        Assert.Equal(1, g.Prj_Open(s_FN2));
+        g.Show(); g.exitToolStripMenuItem_Click(null, null);
+        Form1 h = new Form1();
+        Assert.Equal(1, h.iS_Init);
+        Assert.Equal(2, h._nupSlashPercision.Value);
+
+        // Exit with a plot chosen: the next start lists the plots with it chosen, inputs unchanged.
+        f.Show(); f.exitToolStripMenuItem_Click(null, null);
+        Form1 k = new Form1();
+        Assert.Equal(3, k._cmPlots.Items.Count);
+        Assert.Equal(2, k._cmPlots.SelectedIndex);
+        Assert.Equal("5.5", k.Pre_Litter.Text);
+        Assert.Equal("LAOC", k.dataGridView1.Rows[0].Cells[1].Value);
+        f.Dispose(); g.Dispose(); h.Dispose(); k.Dispose();
     }
 
     [Fact]

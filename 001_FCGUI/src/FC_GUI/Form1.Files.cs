@@ -298,7 +298,7 @@ namespace FC_GUI
         public void newProjectToolStripMenuItem_Click(object sender, System.EventArgs e)
         {
             foreach (Control c in All_Controls())
-                if (c is TextBox && c != _txHelpWnd && c != _txPltFilNam)
+                if (c is TextBox && !(c.Parent is UpDownBase) && c != _txHelpWnd && c != _txPltFilNam)
                     c.Text = "";
             dataGridView1.Rows.Clear();
             _cmPlots.SelectedIndex = -1;
@@ -328,19 +328,29 @@ namespace FC_GUI
                 s_PltErr = "File not found: " + s_FN;
                 return 0;
             }
+            Prj_Restore(s_FN);
+            _txPrjFilNam.Text = s_FN;
+            return 1;
+        }
+
+        /// <summary>
+        /// Restores the inputs and trees of a project file or FuelCalc.ini, and lists its plot file's
+        /// plots with its plot chosen. Returns the file's names and values.
+        /// </summary>
+        unsafe public Dictionary<String, String> Prj_Restore(String s_FN)
+        {
             // The plot list goes first, so restoring _cmPlots loads no plot over the inputs.
             _cmPlots.Items.Clear();
             dt_Plots = new DataTable();
             l_PltTrees = new List<String[]>();
             pltdata.Put_Plots(dt_Plots, "");
             Dictionary<String, String> d = Prj_Read(s_FN);
-            _txPrjFilNam.Text = s_FN;
             String s_Plt, s_Typ, s_Id;
             if (!d.TryGetValue("PlotFile", out s_Plt) || s_Plt == "")
-                return 1;
+                return d;
             _txPltFilNam.Text = s_Plt;
             if (!File.Exists(s_Plt))
-                return 1;
+                return d;
             d.TryGetValue("PlotType", out s_Typ);
             d.TryGetValue(_cmPlots.Name, out s_Id);
             if (Plot_Open(s_Plt, s_Typ ?? "") == 1)
@@ -349,7 +359,7 @@ namespace FC_GUI
                 _cmPlots.SelectedIndex = _cmPlots.Items.IndexOf(s_Id ?? "");
                 iS_PltHold = 0;
             }
-            return 1;
+            return d;
         }
 
         public void saveToolStripMenuItem_Click(object sender, System.EventArgs e)

@@ -122,6 +122,7 @@ namespace FC_GUI
         {
             if (c is CheckBox) return ((CheckBox)c).Checked ? "1" : "0";
             if (c is RadioButton) return ((RadioButton)c).Checked ? "1" : "0";
+            if (c is NumericUpDown) return ((NumericUpDown)c).Value.ToString();
             return c.Text;
         }
 
@@ -208,9 +209,8 @@ namespace FC_GUI
 
         public int RestoreIniPrj()
         {
-            Dictionary<String, String> d = Prj_Read(s_UserFolder + "\\" + "FuelCalc.ini");
+            Dictionary<String, String> d = Prj_Restore(s_UserFolder + "\\" + "FuelCalc.ini");
             String s;
-            if (d.TryGetValue("PlotFile", out s)) _txPltFilNam.Text = s;
             if (d.TryGetValue("ProjectFile", out s)) _txPrjFilNam.Text = s;
             if (d.TryGetValue("Color", out s)) cf.i_Scheme = Convert.ToInt32(s);
             if (d.TryGetValue("ColorARGB", out s)) cf.c_Custom = Color_FromVal(Convert.ToInt32(s));
