@@ -76,6 +76,29 @@ public class Issue7Tests
         f.Dispose();
     }
 
+    // Answers the Save Group As dialog once it is shown, then checks that the three windows
+    // take input (Mono's own record of an enabled window) after Menu_SaveAs.
+    static int SaveAs_Answer(Form1 f, string s_Name, bool b_OK)
+    {
+        Timer t = new Timer { Interval = 100 };
+        t.Tick += (o, e) =>
+        {
+            SpeSavAs_Wnd w = Application.OpenForms.OfType<SpeSavAs_Wnd>().FirstOrDefault(x => x.Visible);
+            if (w == null) return;
+            t.Stop();
+            w._txGrpNam.Text = s_Name;
+            (b_OK ? w._btOK : w._btCancel).PerformClick();
+        };
+        t.Start();
+        int n = f.rps.Menu_SaveAs();
+        Application.DoEvents();
+        var m = typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("IsEnabled",
+            System.Reflection.BindingFlags.Static | System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Public);
+        foreach (Form w in new Form[] { f.rps, f.opttt, f })
+            Assert.True((bool)m.Invoke(null, new object[] { w.Handle }), w.Name + " takes no input");
+        return n;
+    }
+
     [Fact]
     public void Group_SaveLoadDelete_FallsBackToNone()
     {
@@ -96,6 +119,14 @@ public class Issue7Tests
         Assert.Equal("Big pine", f.opttt._dgvRetPri.Rows[0].Cells[17].Value);
         r._cbGrpNam.SelectedItem = "Big pine";
         Assert.Equal("PIPO", r._dgSpecies.Rows[0].Cells[0].Value);
+        // Save Group As, OK then Cancel: each window takes input again; OK lists the new group.
+        f.Show(); f.opttt.Show(); r.Show();
+        Assert.Equal(1, SaveAs_Answer(f, "Pine copy", true));
+        Assert.Contains("Pine copy", r._cbGrpNam.Items.Cast<object>());
+        Assert.Contains("Pine copy", f.opttt._cbSpeGrp.Items.Cast<object>());
+        Assert.Equal(0, SaveAs_Answer(f, "Pine other", false));
+        Assert.DoesNotContain("Pine other", r._cbGrpNam.Items.Cast<object>());
+        r._cbGrpNam.SelectedItem = "Big pine";
         r.Delete();
         Assert.DoesNotContain("Big pine", r._cbGrpNam.Items.Cast<object>());
         Assert.DoesNotContain("Big pine", f.opttt._cbSpeGrp.Items.Cast<object>());

@@ -6,8 +6,8 @@ using System.Windows.Forms;
 namespace FC_GUI
 {
     /// <summary>
-    /// Species group name dialog. Both buttons hide rather than close, so the caller can read
-    /// _txGrpNam and b_Canceled afterwards and reuse the same instance.
+    /// Species group name dialog. Both buttons end the dialog through DialogResult, which hides
+    /// rather than closes, so the caller can read _txGrpNam and b_Canceled afterwards and reuse the same instance.
     /// </summary>
     public class SpeSavAs_Wnd : Form
     {
@@ -90,13 +90,13 @@ namespace FC_GUI
         public void _btCancel_Click( object sender, EventArgs e )
         {
             b_Canceled = true;
-            this.Hide();
+            this.DialogResult = DialogResult.Cancel;
         }
 
         public void _btOK_Click( object sender, EventArgs e )
         {
             b_Canceled = false;
-            this.Hide();
+            this.DialogResult = DialogResult.OK;
         }
 
         /// <summary>
