@@ -1,9 +1,17 @@
 using System;
 using System.IO;
+using System.Linq;
+using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
 // Treatment simulation and the fuel graphs window (F2, F5).
+class Clicker : Control
+{
+    public static void Click(Control c) { new Clicker().InvokeOnClick(c, EventArgs.Empty); }
+}
+
+
 public unsafe class Issue5Tests
 {
     static string s_Data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data");
@@ -71,6 +79,13 @@ public unsafe class Issue5Tests
         f.Run_FC_Sub();
         Assert.True(V(f._txDensity) <= 100);
         Assert.Equal(2, f.graphForm.iN_StandWatch);
+
+        // a typed number does not run; an arrow click (Mono raises it on the arrows' own control) runs once
+        f._nupSlashPercision.Value = 1;
+        Assert.Equal(2, f.graphForm.iN_StandWatch);
+        Clicker.Click(f._nupSlashPercision.Controls.Cast<Control>().First(c => !(c is TextBox)));
+        Assert.Equal(3, f.graphForm.iN_StandWatch);
+        Assert.Equal(1, f._txAGF100Hr.Text.Split('.')[1].Length);
 
         // a bad box or tree cell is named and gives no run
         f.Pre_Litter.Text = "x";

@@ -1902,6 +1902,10 @@ namespace FC_GUI
 			this._nupSlashPercision.Maximum = new decimal(new int[] { 4, 0, 0, 0 });
 			this._nupSlashPercision.Value = new decimal(new int[] { 2, 0, 0, 0 });
 			this._nupSlashPercision.Click += new EventHandler(this._nupSlashPercision_Click);
+			// Mono raises no Click on the up-down for its arrows, only on the arrows' own control.
+			if (Type.GetType("Mono.Runtime") != null)
+				foreach (Control c in this._nupSlashPercision.Controls)
+					if (!(c is TextBox)) c.Click += new EventHandler(this._nupSlashPercision_Click);
 			this._nupSlashPercision.ValueChanged += new EventHandler(this._nupSlashPercision_ValueChanged);
 			// _cbIncludeDead
 			this._cbIncludeDead.Location = new Point(740, 858);
