@@ -42,6 +42,10 @@ public class Issue9Tests
     {
         string s_Dir;
         Form1 f = Setup(out s_Dir);
+        f._cmPlots.SelectedIndex = 0;                          // PP-01, a box changed by hand, run
+        f.Pre_Litter.Text = "9.9";
+        Assert.Equal(1, f.Run_FC_Sub());
+        string s_Tree = (string)f.dataGridView1.Rows[0].Cells[1].Value, s_Post = f._tx_PostLoadTotal.Text, s_BA = f._txPostBasal.Text;
         f.batchToolStripMenuItem_Click(null, null);
         SumRep_Form srf = f.srf;
         Assert.Equal(Path.Combine(s_Dir, "Stand-Out.csv"), srf._txOutFN.Text);
@@ -54,6 +58,13 @@ public class Issue9Tests
         Assert.Equal("1", srf._txErrorCount.Text);
         Assert.Equal("WL-03", srf._txPlot.Text);
         Assert.True(srf._bt_Run.Enabled && !srf._bt_Abort.Enabled);
+        // the main window shows again the plot, inputs, trees and results it had before the batch
+        Assert.Equal("PP-01", f._cmPlots.Text);
+        Assert.Equal("9.9", f.Pre_Litter.Text);
+        Assert.Equal(s_Tree, f.dataGridView1.Rows[0].Cells[1].Value);
+        Assert.Equal(new[] { s_Post, s_BA }, new[] { f._tx_PostLoadTotal.Text, f._txPostBasal.Text });
+        f.plotSummaryToolStripMenuItem_Click(null, EventArgs.Empty);
+        Assert.Contains(File.ReadAllLines(Path.Combine(s_Dir, "Stand-Report.txt")), l => l.StartsWith("Total ") && l.EndsWith(" " + s_Post));
 
         string[] o = File.ReadAllLines(srf._txOutFN.Text);
         Assert.Equal(3, o.Length);

@@ -53,6 +53,9 @@ namespace FC_GUI
             }
             fh_Emi = fbc->i_EmiCalc != 0 ? fopen(s_EmiFN, "w") : null;
             fputs(String.Join(",", s_OutHea) + "\n", fh_Out);
+            // The plots load into the main window: its inputs are kept to be shown again afterwards.
+            String s_Hold = s_UserFolder + "\\" + "Batch.fcp";
+            form1.Prj_Write(s_Hold, null);
 
             InitAvg();
             iX = 0;
@@ -116,6 +119,11 @@ namespace FC_GUI
             delete(fh_Err);
             delete(fh_Emi);
             fh_Emi = null;
+            form1.iS_PltHold = 1;
+            form1.Prj_Read(s_Hold);
+            form1.iS_PltHold = 0;
+            if (form1.Run_BadInput() == "")
+                form1.Run_FC_Sub();
             Put_Strata();
             iS_Running = 0;
             ButtonState_Ready();
