@@ -33,6 +33,7 @@ public class Issue10Tests
     {
         Form1 f = Run();
         f.clb_wnd._clbSections.SetItemChecked(3, false);          // Slash
+        f._cbThinning.SelectedItem = "CanopyBulkDensity";      // a value of 14 or more characters
         f.plotSummaryToolStripMenuItem_Click(null, EventArgs.Empty);
         String[] sr = File.ReadAllLines(Path.Combine(Path.GetDirectoryName(f._txPrjFilNam.Text), "Prj1-Report.txt"));
 
@@ -40,6 +41,7 @@ public class Issue10Tests
         foreach (String s in CLB_Wnd.sr_Sections.Where(s => s != "Slash"))
             Assert.Contains("== " + s + " ==", sr);
         Assert.Contains(sr, s => s.StartsWith("Plot ") && s.EndsWith(" PP-01"));
+        Assert.Contains(sr, s => s.StartsWith("Thinning ") && s.EndsWith(" yes CanopyBulkDensity"));
         Assert.Contains(sr, s => s.StartsWith("Total ") && s.Contains(" " + f.Pre_TotalFuel.Text + " ")
             && s.EndsWith(" " + f._tx_PostLoadTotal.Text));
         Assert.Contains(sr, s => s.StartsWith("Density trees/acre") && s.Contains(" " + f._txPreDensity.Text + " ")

@@ -524,6 +524,7 @@ namespace FC_GUI
 			// showFuelModleToolStripMenuItem
 			this.showFuelModleToolStripMenuItem.Name = "showFuelModleToolStripMenuItem";
 			this.showFuelModleToolStripMenuItem.Text = "Show fuel models";
+			this.showFuelModleToolStripMenuItem.Visible = false;
 			// optionsToolStripMenuItem
 			this.optionsToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] {
 				this.settingsToolStripMenuItem, this.equationTableToolStripMenuItem, this.colorSettingsToolStripMenuItem});
@@ -1811,7 +1812,7 @@ namespace FC_GUI
 			this._txFMSsavGrass.Location = new Point(120, 60);
 			this._txFMSsavGrass.Name = "_txFMSsavGrass";
 			this._txFMSsavGrass.Size = new Size(60, 20);
-			this._txFMSsavGrass.Text = "2000";
+			this._txFMSsavGrass.Text = "1800";
 			// _lbFMSShrub
 			this._lbFMSShrub.AutoSize = true;
 			this._lbFMSShrub.Location = new Point(190, 44);
@@ -1821,7 +1822,7 @@ namespace FC_GUI
 			this._txFMSsavShrub.Location = new Point(190, 60);
 			this._txFMSsavShrub.Name = "_txFMSsavShrub";
 			this._txFMSsavShrub.Size = new Size(60, 20);
-			this._txFMSsavShrub.Text = "2000";
+			this._txFMSsavShrub.Text = "1500";
 			// _lbFMS1Hr
 			this._lbFMS1Hr.AutoSize = true;
 			this._lbFMS1Hr.Location = new Point(260, 44);
@@ -1831,7 +1832,7 @@ namespace FC_GUI
 			this._txFMSsav1Hr.Location = new Point(260, 60);
 			this._txFMSsav1Hr.Name = "_txFMSsav1Hr";
 			this._txFMSsav1Hr.Size = new Size(60, 20);
-			this._txFMSsav1Hr.Text = "1500";
+			this._txFMSsav1Hr.Text = "2000";
 			// _lbFMSFuelBedDep
 			this._lbFMSFuelBedDep.AutoSize = true;
 			this._lbFMSFuelBedDep.Location = new Point(8, 91);

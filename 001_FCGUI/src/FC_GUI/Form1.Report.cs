@@ -64,12 +64,12 @@ namespace FC_GUI
             return 1;
         }
 
-        // one "label  value  value ..." line, columns 14 wide after a 26 wide label
+        // one "label  value  value ..." line, columns 14 wide (a space, then 13) after a 26 wide label
         static String Rep_Line(String s_Lab, params String[] sr_Val)
         {
             String s = s_Lab.PadRight(26);
             foreach (String v in sr_Val)
-                s += v.PadLeft(14);
+                s += " " + v.PadLeft(13);
             return s;
         }
 
