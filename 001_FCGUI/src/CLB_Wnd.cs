@@ -76,7 +76,7 @@ public partial class CLB_Wnd : System.Windows.Forms.Form
     {
         // Hide and cancel so the checked sections stay for the next report.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == System.Windows.Forms.CloseReason.UserClosing;
     }
 
     protected override void Dispose(bool disposing)

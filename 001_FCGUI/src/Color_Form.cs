@@ -315,10 +315,10 @@ public partial class Color_Form :Form
 		System.Object sender, 
 		System.Windows.Forms.FormClosingEventArgs e)
     {
-        // Cancelling the close keeps this instance alive, so later calls through its fields and
+        // Cancelling a user's close keeps this instance alive, so later calls through its fields and
         // Show still work.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     public void rb_Primary_Click(System.Object sender, System.EventArgs e)

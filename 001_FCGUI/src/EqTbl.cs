@@ -394,7 +394,7 @@ public partial class EqTbl : Form
         // Hide and cancel so the grid and the shown reference are kept for the next showing. The
         // user's close never disposes the form.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     //**********************************************************************

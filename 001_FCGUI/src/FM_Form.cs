@@ -248,7 +248,7 @@ public partial class FM_Form : Form
         // Hide and cancel so the same instance, with its selections, can be shown again. The
         // user's close never disposes it.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     //**********************************************************************

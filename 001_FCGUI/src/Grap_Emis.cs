@@ -733,8 +733,8 @@ public unsafe partial class Grap_Emis : Form
 		_udRotation.Increment = new decimal(new int[] { 5, 0, 0, 0 });
 		_udRotation.Location = new Point(560, 311);
 		_udRotation.Margin = new Padding(2);
-		_udRotation.Maximum = new decimal(new int[] { 200, 0, 0, 0 });
-		_udRotation.Minimum = new decimal(new int[] { 200, 0, 0, int.MinValue });
+		_udRotation.Maximum = new decimal(new int[] { 185, 0, 0, 0 });
+		_udRotation.Minimum = new decimal(new int[] { 185, 0, 0, int.MinValue });
 		_udRotation.Name = "_udRotation";
 		_udRotation.Size = new Size(49, 20);
 		_udRotation.TabIndex = 13;
@@ -743,8 +743,8 @@ public unsafe partial class Grap_Emis : Form
 		_upInclination.Increment = new decimal(new int[] { 5, 0, 0, 0 });
 		_upInclination.Location = new Point(633, 310);
 		_upInclination.Margin = new Padding(2);
-		_upInclination.Maximum = new decimal(new int[] { 185, 0, 0, 0 });
-		_upInclination.Minimum = new decimal(new int[] { 185, 0, 0, int.MinValue });
+		_upInclination.Maximum = new decimal(new int[] { 95, 0, 0, 0 });
+		_upInclination.Minimum = new decimal(new int[] { 95, 0, 0, int.MinValue });
 		_upInclination.Name = "_upInclination";
 		_upInclination.Size = new Size(49, 20);
 		_upInclination.TabIndex = 14;
@@ -1289,7 +1289,7 @@ public unsafe partial class Grap_Emis : Form
 	public void Grap_Emis_FormClosing(object sender, FormClosingEventArgs e)
 	{
 		Hide();
-		e.Cancel = true;
+		e.Cancel = e.CloseReason == CloseReason.UserClosing;
 	}
 
 	public void _txXAxis_KeyDown(object sender, KeyEventArgs e)

@@ -1391,7 +1391,7 @@ public void textBox1_TextChanged(object sender, EventArgs e)
 public void GraphForm_FormClosing(object sender, FormClosingEventArgs e)
 {
 	Hide();
-	e.Cancel = true;
+	e.Cancel = e.CloseReason == CloseReason.UserClosing;
 }
 
 public void button1_Click(object sender, EventArgs e)

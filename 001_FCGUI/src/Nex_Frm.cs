@@ -86,7 +86,7 @@ public unsafe partial class Nex_Frm : Form
     public void Nex_Frm_FormClosing(object sender, FormClosingEventArgs e)
     {
         Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     protected override void Dispose(bool disposing)

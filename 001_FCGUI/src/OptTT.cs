@@ -480,6 +480,6 @@ public partial class OptTT : Form
     public void OptTT_FormClosing(object sender, FormClosingEventArgs e)
     {
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 }

@@ -81,7 +81,7 @@ public partial class PltData : Form
     {
         // Hidden, not closed, so the main window's reference stays usable.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     protected override void Dispose(bool disposing)

@@ -117,7 +117,7 @@ public partial class RPS_Wnd : Form
         string str = (string)null;
         if (_cbGrpNam.Items.Count <= 0)
             return;
-        str = _cbGrpNam.SelectedText.ToString();
+        str = _cbGrpNam.Text.ToString();
         GrpGrid_Load(str);
     }
 
@@ -354,11 +354,12 @@ public partial class RPS_Wnd : Form
         else
         {
             GrpGrid_Save(str);
-            // A name already in the group list is not added again.
+            // A name already in either list is not added again.
             int num2 = _cbGrpNam.FindStringExact(str);
             if (num2 < 0)
                 _cbGrpNam.Items.Add((object)str);
-            _cbSpeGrp.Items.Add((object)str);
+            if (!_cbSpeGrp.Items.Contains((object)str))
+                _cbSpeGrp.Items.Add((object)str);
         }
     }
 
@@ -392,7 +393,7 @@ public partial class RPS_Wnd : Form
         // Closing is cancelled and the form only hidden, so the same instance and its grid
         // contents survive to be shown again.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     public void _dgSpecies_MouseClick(object sender, MouseEventArgs e)

@@ -93,7 +93,7 @@ public partial class Strata : System.Windows.Forms.Form
     {
         // Hidden, not closed, so the main window and the batch window keep their reference.
         this.Hide();
-        e.Cancel = true;
+        e.Cancel = e.CloseReason == CloseReason.UserClosing;
     }
 
     protected override void Dispose(bool disposing)

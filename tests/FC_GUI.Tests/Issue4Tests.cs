@@ -1,4 +1,5 @@
 using System.IO;
+using System.Reflection;
 using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
@@ -24,6 +25,24 @@ public class Issue4Tests
         Assert.Same(f.strata._dgStrata, f.srf._dgStrata);
         Assert.Same(f._bt_SumRepUpdate, f.srf._btRefresh);
         Assert.Equal(1025, ((Form)f).Height);
+        f.Dispose();
+        // An empty FC-UD.txt starts in the default user folder.
+        string s_UD = Path.Combine(Application.StartupPath, "FC-UD.txt"), s_Keep = File.ReadAllText(s_UD);
+        File.WriteAllText(s_UD, "");
+        try { f = new Form1(); Assert.Equal("FuelCalc", Path.GetFileName(f.s_UserFolder)); f.Dispose(); }
+        finally { File.WriteAllText(s_UD, s_Keep); }
+    }
+
+    [Fact]
+    public void UserCloseHidesEachWindow_ExitClosesIt()
+    {
+        Form1 f = new Form1();
+        MethodInfo fire = typeof(Form).GetMethod("FireClosingEvents", BindingFlags.NonPublic | BindingFlags.Instance);
+        foreach (Form w in new Form[] { f.cf, f.eqtbl, f.graphForm, f.grap_emis, f.pltdata, f.clb_wnd, f.nex_frm, f.opttt, f.strata, f.rps, f.fm, f.srf })
+        {
+            Assert.True((bool)fire.Invoke(w, new object[] { CloseReason.UserClosing, false }), w.Name);
+            Assert.False((bool)fire.Invoke(w, new object[] { CloseReason.ApplicationExitCall, false }), w.Name);
+        }
         f.Dispose();
     }
 

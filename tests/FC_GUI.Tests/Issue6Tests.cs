@@ -1,3 +1,5 @@
+using System.Reflection;
+using System.Windows.Forms;
 using System.Windows.Forms.DataVisualization.Charting;
 using FC_GUI;
 using Xunit;
@@ -116,6 +118,13 @@ public unsafe class Issue6Tests
         Assert.Equal(5, ca.AxisX.Interval);
         Assert.Equal(500, ca.AxisY.Maximum);
         Assert.Equal(50, ca.AxisY.Interval);
+        // A typed rotation or inclination past the chart's 180 and 90 degrees is kept within them.
+        g._udRotation.Text = "190"; g._upInclination.Text = "150";
+        foreach (NumericUpDown ud in new[] { g._udRotation, g._upInclination })    // as when the box is left
+            typeof(NumericUpDown).GetMethod("ValidateEditText", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(ud, null);
+        Assert.NotEqual(0, g._udRotation.Value * g._upInclination.Value);
+        Assert.InRange(ca.Area3DStyle.Rotation, -180, 180);
+        Assert.InRange(ca.Area3DStyle.Inclination, -90, 90);
         f.Dispose();
     }
 }

@@ -119,6 +119,9 @@ public class Issue7Tests
         Assert.Equal("Big pine", f.opttt._dgvRetPri.Rows[0].Cells[17].Value);
         r._cbGrpNam.SelectedItem = "Big pine";
         Assert.Equal("PIPO", r._dgSpecies.Rows[0].Cells[0].Value);
+        r._dgSpecies.Rows.Clear();
+        r.GrpCmbBox_Selected();                                // the chosen group's rows again
+        Assert.Equal("PIPO", r._dgSpecies.Rows[0].Cells[0].Value);
         // Save Group As, OK then Cancel: each window takes input again; OK lists the new group.
         f.Show(); f.opttt.Show(); r.Show();
         Assert.Equal(1, SaveAs_Answer(f, "Pine copy", true));

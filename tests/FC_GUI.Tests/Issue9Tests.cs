@@ -2,6 +2,7 @@ using System;
 using System.Globalization;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
@@ -103,6 +104,9 @@ public class Issue9Tests
         f._ckBroadBurn.Checked = false;
         Assert.Equal(1, f.SumRep_Init());
         SumRep_Form srf = f.srf;
+        srf.Show();                                             // Escape before a run starts none
+        typeof(Form).GetMethod("ProcessDialogKey", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(srf, new object[] { Keys.Escape });
+        Assert.False(File.Exists(srf._txOutFN.Text));
         // Abort pressed while the first plot runs
         srf._txPlot.TextChanged += (s, ev) => srf._bt_Abort_Click(null, null);
         Assert.Equal(1, srf.Batch_Run(0));

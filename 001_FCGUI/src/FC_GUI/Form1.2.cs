@@ -47,9 +47,9 @@ namespace FC_GUI
 
             }
 
-            // If the file exists but is empty, s_Lines has length 0 and indexing element 0 throws.
+            // An empty file keeps the default name too.
             if (s_Lines != null)
-                s_FSFC = s_Lines[0];
+                s_FSFC = s_Lines.FirstOrDefault() ?? "FuelCalc";
 
 
 
@@ -97,7 +97,7 @@ namespace FC_GUI
             }
             else if (s_OS == "WinXP")
             {
-                s_FileN = s_Temp + "\\Application Data\\Local Settings\\" + this.s_FSFC;
+                s_FileN = s_Temp + "\\Local Settings\\Application Data\\" + this.s_FSFC;
 
             }
             else // Other

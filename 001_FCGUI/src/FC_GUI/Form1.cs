@@ -53,9 +53,10 @@ namespace FC_GUI
 
             int returnCode = regsvr32.ExitCode;
             // blnUnRegistered is always true, so this fails when Start returned false or the exit
-            // code is non-zero. On this path the Process is returned without Close or Dispose.
+            // code is non-zero.
             if ((returnCode != 0) || blnStarted != blnUnRegistered)
             {
+                regsvr32.Close();
                 return 0;
             }
             regsvr32.Close();

@@ -233,7 +233,7 @@ namespace FC_GUI
             form1.Rep_Show(_txErrFN.Text);
         }
 
-        public void SumRep_Form_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e) { Hide(); e.Cancel = true; }
+        public void SumRep_Form_FormClosing(object sender, System.Windows.Forms.FormClosingEventArgs e) { Hide(); e.Cancel = e.CloseReason == CloseReason.UserClosing; }
 
         /// <summary>
         /// The emission file's header row: plot id, with b_EmiCod the expanded groups' columns, then

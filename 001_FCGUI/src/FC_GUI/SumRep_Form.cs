@@ -622,7 +622,7 @@ namespace FC_GUI
             //
             AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
             AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
-            CancelButton = _bt_Run;
+            CancelButton = _bt_Abort;
             ClientSize = new System.Drawing.Size(547, 395);
             Controls.Add(label9);
             Controls.Add(_txInTreFN);
