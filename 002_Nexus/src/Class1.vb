@@ -87,6 +87,7 @@ End Module
         aClsFuelModel.deadHeatContent = Me.deadHeatContent
         aClsFuelModel.liveHeatContent = Me.liveHeatContent
         aClsFuelModel.fuelModelName = Me.fuelModelName
+        aClsFuelModel.loadDeadHerb = Me.loadDeadHerb
         clone = aClsFuelModel
 
     End Function
@@ -145,7 +146,7 @@ End Class
     '
     ' Array of (Fuel model) files currently loaded into the collection
     '
-    Dim fmFNames() As String
+    Dim fmFNames(-1) As String
     '
     ' Error string
     '
@@ -323,6 +324,8 @@ Error_Handler:
         Dim vals() As String
         Dim idx As Short
         Dim inputStr As String
+        ' A value that does not convert fails the file like a short line, so the file is closed.
+        On Error GoTo Bad_Value
         success = True
         FetchNextFM = True
         '
@@ -410,7 +413,11 @@ Error_Handler:
                 End Select
             Next idx
         End If
-
+        Exit Function
+Bad_Value:
+        errStr = "Wrong value in line number " & lineNum
+        success = False
+        FetchNextFM = False
     End Function
 
     Private Function ReadFMUnits() As Boolean

@@ -629,7 +629,7 @@ err_handler:
         '--- flame length
         If ins.VegType = 2 Then
             results.Low.FlameLength = ByramsEquation(Low.FirelineIntensity)
-            results.High.FlameLength = ThomasEquation(FireLineIntensity)
+            results.High.FlameLength = ThomasEquation(High.FirelineIntensity)
             ' Conifer blends the two flame-length equations by the transition value, both applied
             ' to the combined intensity.
             results.FlameLength = ByramsEquation(FireLineIntensity) + TransitionFunction * (ThomasEquation(FireLineIntensity) - ByramsEquation(FireLineIntensity))

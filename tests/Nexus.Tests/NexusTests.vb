@@ -43,6 +43,7 @@ Public Class NexusTests
         Assert.True(o.TorchingIndex > 0 And o.TorchingIndex < o.CrowningIndex)
         Assert.Equal(o.FlameLength, 0.0775 * (o.FirelineIntensity * 3.459) ^ 0.46 * 3.281 _
                      + o.TransitionFunction * (0.2 * o.FirelineIntensity ^ (2 / 3) - 0.0775 * (o.FirelineIntensity * 3.459) ^ 0.46 * 3.281), 6)
+        Assert.Equal(0.2 * o.High.FirelineIntensity ^ (2 / 3), o.High.FlameLength, 6)
         ' The indexes are the open winds at which the fire type changes.
         Dim ins = Stand()
         For Each c In New Double()() {New Double() {0.95 * o.TorchingIndex, 1}, New Double() {1.05 * o.TorchingIndex, 2}, New Double() {1.05 * o.CrowningIndex, 4}}
@@ -68,6 +69,7 @@ Public Class NexusTests
 
     <Fact> Public Sub N2_LoadFuelModelFile()
         Dim io As New FuelModel_IO
+        Assert.Equal("", io.FMfileNames(0))
         Assert.True(io.LoadFuelModel("fuelmdl.txt"), io.errStr)
         Dim fms = io.fmColl
         Assert.Equal(53, fms.Count)
