@@ -15,6 +15,6 @@ run() {  # run <project folder> <test dll name>
     (cd "$out" && xvfb-run -a mono xunit.console.exe "$2" -parallel none)
 }
 
-dotnet build 002_Nexus/example -nologo -v q
+dotnet build Nexus/example -nologo -v q
 run Nexus.Tests Nexus.Tests.dll
 run FC_GUI.Tests FC_GUI.Tests.dll
