@@ -1,6 +1,6 @@
 // The FuelCalc block: one run's inputs and results, made by FuelCalc_New, freed by
-// Module1.cwn(FC, 1u). Issue 5 (treatment simulation) fills the engine and the accessors;
-// issue 6 the fuel models, emissions and crown fire parts.
+// Module1.cwn(FC, 1u). The treatment engine (FC_Engine.cs) fills it; its emission part lies in
+// Grap_Emis.Series.cs.
 
 /// <summary>
 /// One tree record of the run (a row of the tree grid).

@@ -1,4 +1,4 @@
-// Issue 9: the strata averages window.
+// The strata averages window.
 using System;
 using System.Windows.Forms;
 

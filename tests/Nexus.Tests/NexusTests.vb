@@ -36,7 +36,7 @@ Public Class NexusTests
         File.WriteAllLines(TempFile, lines)
     End Function
 
-    <Fact> Public Sub N1_FireBehaviourAndCrownIndexes()
+    <Fact> Public Sub FireBehaviourAndCrownIndexes()
         Dim o = Calc(Stand())
         Assert.Equal(0, o.ErrorNumber)
         Assert.True(o.RateOfSpread > 0 And o.FlameLength > 0 And o.HeatPerUnitArea > 0)
@@ -67,7 +67,7 @@ Public Class NexusTests
         Assert.Equal(o.CrownCriticalSurfaceROS, at.High.RateOfSpread, 6)
     End Sub
 
-    <Fact> Public Sub N2_LoadFuelModelFile()
+    <Fact> Public Sub LoadFuelModelFile()
         Dim io As New FuelModel_IO
         Assert.Equal("", io.FMfileNames(0))
         Assert.True(io.LoadFuelModel("fuelmdl.txt"), io.errStr)
@@ -95,7 +95,7 @@ Public Class NexusTests
         Assert.Equal(52, fms.Count)
     End Sub
 
-    <Fact> Public Sub N3_Utilities()
+    <Fact> Public Sub Utilities()
         Dim u As New clsUtility
         Assert.Equal(5, u.max(3, 5)) : Assert.Equal(7, u.max(3, 5, 7)) : Assert.Equal(2, u.min(4, 2))
         Assert.True(u.FileExists("fuelmdl.txt")) : Assert.False(u.FileExists("nofile.txt"))

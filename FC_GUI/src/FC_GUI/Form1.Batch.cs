@@ -1,4 +1,4 @@
-// Issue 9: the batch window's start.
+// The batch window's start.
 using System;
 using System.IO;
 using System.Windows.Forms;

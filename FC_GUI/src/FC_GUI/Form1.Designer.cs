@@ -2155,7 +2155,7 @@ namespace FC_GUI
 			this._btNexus.Size = new Size(120, 23);
 			this._btNexus.Text = "Crown fire (Nexus)...";
 			this._btNexus.UseVisualStyleBackColor = true;
-			this._btNexus.Click += (s, e) => this.nex_frm.Show(); // no handler in Form1.4.cs: opens the Nexus window
+			this._btNexus.Click += (s, e) => this.nex_frm.Show(); // no handler in Form1.Handlers.cs: opens the Nexus window
 			// label25
 			this.label25.AutoSize = true;
 			this.label25.Location = new Point(8, 16);

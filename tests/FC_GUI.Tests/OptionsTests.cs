@@ -4,8 +4,8 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Treatments, retention priorities and species groups (F6, F7).
-public class Issue7Tests
+// Treatments, retention priorities and species groups.
+public class OptionsTests
 {
     [Fact]
     public void SavedTreatment_RestoresEveryControl_AndIsKept()
@@ -62,6 +62,7 @@ public class Issue7Tests
     {
         Form1 f = new Form1();
         OptTT o = f.opttt;
+        o._btTreat_LoadDef_Click(null, null);       // drops a treatment saved by another test
         Assert.Equal("", o.RetPri_Check());
         Assert.Equal("", o.Treat_Check());
         o._dgvRetPri.Rows[1].Cells[3].Value = "120";

@@ -4,8 +4,8 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Start and close of the program (F1, F13).
-public class Issue4Tests
+// Start and close of the program.
+public class StartTests
 {
     [Fact]
     public void Start_MakesUserFolder_Title_AndJoinsEveryWindow()

@@ -1,4 +1,4 @@
-// Issue 9: the batch run, its output, error and emission files and the strata averages.
+// The batch run, its output, error and emission files and the strata averages.
 using System;
 using System.Globalization;
 using System.Windows.Forms;

@@ -3,8 +3,8 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Plot, tree and project files, CSV export, the plot data window (F8, F9).
-public class Issue8Tests
+// Plot, tree and project files, CSV export, the plot data window.
+public class FilesTests
 {
     static string Sample = Path.Combine(Application.StartupPath, "Data", "SamplePlots.csv");
 

@@ -7,8 +7,8 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Batch runs over a plot file and the strata averages (F10).
-public class Issue9Tests
+// Batch runs over a plot file and the strata averages.
+public class BatchTests
 {
     // The sample plot file in a new folder, plot MC-02's first tree given a retention of 5, and
     // a main window with a thinning and a burn, the project in that folder.

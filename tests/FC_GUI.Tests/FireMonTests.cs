@@ -4,9 +4,9 @@ using System.IO;
 using System.Linq;
 using Xunit;
 
-// FireMon export (F15) on the stand-in database: stubs/firemon/make_sample.sh builds it here;
+// FireMon export on the stand-in database: stubs/firemon/make_sample.sh builds it here;
 // the driver is registered by stubs/firemon/register.sh (.ci/run).
-public class Issue11Tests
+public class FireMonTests
 {
     static String Sample(String s_Dir)
     {

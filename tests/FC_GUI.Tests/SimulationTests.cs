@@ -5,14 +5,14 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Treatment simulation and the fuel graphs window (F2, F5).
+// Treatment simulation and the fuel graphs window.
 class Clicker : Control
 {
     public static void Click(Control c) { new Clicker().InvokeOnClick(c, EventArgs.Empty); }
 }
 
 
-public unsafe class Issue5Tests
+public unsafe class SimulationTests
 {
     static string s_Data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data");
 

@@ -4,8 +4,8 @@ using System.Windows.Forms.DataVisualization.Charting;
 using FC_GUI;
 using Xunit;
 
-// Fuel models, crown fire indexes and emissions at the end of a run (F3, F4).
-public unsafe class Issue6Tests
+// Fuel models, crown fire indexes and emissions at the end of a run.
+public unsafe class FireAndEmissionsTests
 {
     // A stand before and after a thinning with a broadcast burn: loads tons/acre.
     static FuelCalc* Stand()

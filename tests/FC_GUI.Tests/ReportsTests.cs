@@ -6,8 +6,8 @@ using System.Windows.Forms;
 using FC_GUI;
 using Xunit;
 
-// Reports, equation table, help and about (F11, F12, F14).
-public class Issue10Tests
+// Reports, equation table, help and about.
+public class ReportsTests
 {
     static double V(String s) { return double.Parse(s, CultureInfo.InvariantCulture); }
 
