@@ -14,8 +14,8 @@ public partial class GraphForm
     {
         int iN = iN_StandWatch + 1;
         float*[] fr = { fr_Basal, fr_Density, fr_AvailFuel, fr_CBD };
-        float[] f_Pre = { Module1.czo(FC), Module1.czn(FC), Module1.czm(FC), Module1.czj(FC) };
-        float[] f_Post = { Module1.czy(FC), Module1.czx(FC), Module1.czw(FC), Module1.czt(FC) };
+        float[] f_Pre = { Module1.BA_Pre(FC), Module1.Density_Pre(FC), Module1.CanFuel_Pre(FC), Module1.CBD_Pre(FC) };
+        float[] f_Post = { Module1.BA_Post(FC), Module1.Density_Post(FC), Module1.CanFuel_Post(FC), Module1.CBD_Post(FC) };
         for (int k = 0; k < 4; k++)
         {
             if (iN > 51)

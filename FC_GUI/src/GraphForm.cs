@@ -85,13 +85,13 @@ public unsafe int Update(FuelCalc* FC, string s_Pth)
 	_chFuels.Series["Series3"].Points.Clear();
 	_chFuels.Series["Series4"].Points.Clear();
 
-	f_Fuel = GraphFineFuel(Module1.dce(FC), Module1.dat(FC), Module1.dap(FC), Module1.dbc(FC), Module1.dbt(FC));
+	f_Fuel = GraphFineFuel(Module1.Pre_Litter(FC), Module1.ThinSlash_Litter(FC), Module1.PrunSlash_Litter(FC), Module1.ToPile_Litter(FC), Module1.Post_Litter(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphFineFuel(Module1.dcf(FC), Module1.dau(FC), Module1.daq(FC), Module1.dbd(FC), Module1.dbq(FC));
+	f_Fuel = GraphFineFuel(Module1.Pre_1Hr(FC), Module1.ThinSlash_1Hr(FC), Module1.PrunSlash_1Hr(FC), Module1.ToPile_1Hr(FC), Module1.Post_1Hr(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphFineFuel(Module1.dcg(FC), Module1.dav(FC), Module1.dar(FC), Module1.dbe(FC), Module1.dbr(FC));
+	f_Fuel = GraphFineFuel(Module1.Pre_10Hr(FC), Module1.ThinSlash_10Hr(FC), Module1.PrunSlash_10Hr(FC), Module1.ToPile_10Hr(FC), Module1.Post_10Hr(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphFineFuel(Module1.dch(FC), Module1.daw(FC), Module1.das(FC), Module1.dbf(FC), Module1.dbs(FC));
+	f_Fuel = GraphFineFuel(Module1.Pre_100Hr(FC), Module1.ThinSlash_100Hr(FC), Module1.PrunSlash_100Hr(FC), Module1.ToPile_100Hr(FC), Module1.Post_100Hr(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
 
 	_chFuels1kHr.Series["Series1"].Points.Clear();
@@ -100,27 +100,27 @@ public unsafe int Update(FuelCalc* FC, string s_Pth)
 	_chFuels1kHr.Series["Series4"].Points.Clear();
 
 	// Sound size classes
-	f_Fuel = GraphCoarseFuel(Module1.dci(FC), Module1.dax(FC), 0f, Module1.dbg(FC), Module1.dbu(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Snd1(FC), Module1.ThinSlash_Snd1(FC), 0f, Module1.ToPile_Snd1(FC), Module1.Post_Snd1(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcj(FC), Module1.day(FC), 0f, Module1.dbh(FC), Module1.dbv(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Snd2(FC), Module1.ThinSlash_Snd2(FC), 0f, Module1.ToPile_Snd2(FC), Module1.Post_Snd2(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dck(FC), Module1.daz(FC), 0f, Module1.dbi(FC), Module1.dbw(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Snd3(FC), Module1.ThinSlash_Snd3(FC), 0f, Module1.ToPile_Snd3(FC), Module1.Post_Snd3(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcl(FC), Module1.dba(FC), 0f, Module1.dbj(FC), Module1.dbx(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Snd4(FC), Module1.ThinSlash_Snd4(FC), 0f, Module1.ToPile_Snd4(FC), Module1.Post_Snd4(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcm(FC), Module1.dbb(FC), 0f, Module1.dbk(FC), Module1.dby(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Snd5(FC), Module1.ThinSlash_Snd5(FC), 0f, Module1.ToPile_Snd5(FC), Module1.Post_Snd5(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
 
 	// Rotten size classes
-	f_Fuel = GraphCoarseFuel(Module1.dcn(FC), 0f, 0f, Module1.dbl(FC), Module1.dbz(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Rot1(FC), 0f, 0f, Module1.ToPile_Rot1(FC), Module1.Post_Rot1(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dco(FC), 0f, 0f, Module1.dbm(FC), Module1.dca(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Rot2(FC), 0f, 0f, Module1.ToPile_Rot2(FC), Module1.Post_Rot2(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcp(FC), 0f, 0f, Module1.dbn(FC), Module1.dcb(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Rot3(FC), 0f, 0f, Module1.ToPile_Rot3(FC), Module1.Post_Rot3(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcq(FC), 0f, 0f, Module1.dbo(FC), Module1.dcc(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Rot4(FC), 0f, 0f, Module1.ToPile_Rot4(FC), Module1.Post_Rot4(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
-	f_Fuel = GraphCoarseFuel(Module1.dcr(FC), 0f, 0f, Module1.dbp(FC), Module1.dcd(FC));
+	f_Fuel = GraphCoarseFuel(Module1.Pre_Rot5(FC), 0f, 0f, Module1.ToPile_Rot5(FC), Module1.Post_Rot5(FC));
 	if (f_Fuel > f_Max) f_Max = f_Fuel;
 
 	if (f_Max < 1.0)
@@ -149,32 +149,32 @@ public unsafe int Update(FuelCalc* FC, string s_Pth)
 	_chFuels.ChartAreas["ChartArea1"].AxisY.Maximum = f_Axis;
 	_chFuels1kHr.ChartAreas["ChartArea1"].AxisY.Maximum = f_Axis;
 
-	Module1.TimberGraphs(chart2, _txBoardFeet, "Series1", Module1.dad(FC), Module1.dah(FC));
-	Module1.TimberGraphs(chart2, _txCubicFeet, "Series2", Module1.dac(FC), Module1.dag(FC));
-	Module1.TimberGraphs(chart2, _txMerchantable, "Series3", Module1.dae(FC), Module1.dai(FC));
+	Module1.TimberGraphs(chart2, _txBoardFeet, "Series1", Module1.BoardFt_Standing(FC), Module1.BoardFt_Harvested(FC));
+	Module1.TimberGraphs(chart2, _txCubicFeet, "Series2", Module1.CubicFt_Standing(FC), Module1.CubicFt_Harvested(FC));
+	Module1.TimberGraphs(chart2, _txMerchantable, "Series3", Module1.Merch_Standing(FC), Module1.Merch_Harvested(FC));
 
-	f_Pre = Module1.czm(FC);
-	f_Post = Module1.czw(FC);
+	f_Pre = Module1.CanFuel_Pre(FC);
+	f_Post = Module1.CanFuel_Post(FC);
 	Module1.TimberGraphs(_chAvailFuel, _txAvailFuelChart, "Series1", f_Post, f_Pre - f_Post);
 
-	f_Pre = Module1.czs(FC);
-	f_Post = Module1.daf(FC);
+	f_Pre = Module1.Cover_Pre(FC);
+	f_Post = Module1.Cover_Post(FC);
 	Module1.TimberGraphs(_chCover, _txCoverChart, "Series1", f_Post, f_Pre - f_Post);
 
-	f_Pre = Module1.czn(FC);
-	f_Post = Module1.czx(FC);
+	f_Pre = Module1.Density_Pre(FC);
+	f_Post = Module1.Density_Post(FC);
 	Module1.TimberGraphs(_chDensity, _txDensity, "Series1", f_Post, f_Pre - f_Post);
 
-	f_Pre = Module1.czo(FC);
-	f_Post = Module1.czy(FC);
+	f_Pre = Module1.BA_Pre(FC);
+	f_Post = Module1.BA_Post(FC);
 	Module1.TimberGraphs(_chBasal, _txBasalArea, "Series1", f_Post, f_Pre - f_Post);
 
-	f_Pre = Module1.czj(FC);
-	f_Post = Module1.czt(FC);
+	f_Pre = Module1.CBD_Pre(FC);
+	f_Post = Module1.CBD_Post(FC);
 	Module1.TimberGraphs(_chCBD, _txCBD, "Series1", f_Post, f_Pre - f_Post);
 
-	f_Pre = Module1.dan(FC);
-	f_Post = Module1.dao(FC);
+	f_Pre = Module1.ExcStemDen_Pre(FC);
+	f_Post = Module1.ExcStemDen_Post(FC);
 	Module1.TimberGraphs(_chExcdStemDen, _txExcdStemDen, "Series1", f_Post, f_Pre - f_Post);
 
 	StandWatch_PrePost(FC);
