@@ -1,6 +1,6 @@
 // The FuelCalc block: one run's inputs and results, made by FuelCalc_New, freed by
-// Module1.cwn(FC, 1u). The treatment engine (FC_Engine.cs) fills it; its emission part lies in
-// Grap_Emis.Series.cs.
+// Module1.FuelCalc_Delete(FC, 1u). The treatment engine (FC_Engine.cs) fills it; its emission
+// part lies in Grap_Emis.Series.cs.
 
 /// <summary>
 /// One tree record of the run (a row of the tree grid).
@@ -87,7 +87,7 @@ public static unsafe partial class Module1
         iL_Duff = 14, iL_Grass = 15, iL_Shrub = 16, iL_Lichen = 17, iL_Moss = 18, N_LOAD = 19;
 
     /// <summary>
-    /// A new zero-filled block with the CBH threshold set; freed by cwn(FC, 1u).
+    /// A new zero-filled block with the CBH threshold set; freed by FuelCalc_Delete(FC, 1u).
     /// </summary>
     public static FuelCalc* FuelCalc_New()
     {

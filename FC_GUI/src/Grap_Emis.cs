@@ -470,7 +470,7 @@ public unsafe partial class Grap_Emis : Form
 	/// Frees the emission buffers. This runs only from Dispose(true), so the pointers are invalid
 	/// afterwards.
 	/// </summary>
-	private void dfx()
+	private void ReleaseResources()
 	{
 		if (components != null)
 		{
@@ -1335,7 +1335,7 @@ public unsafe partial class Grap_Emis : Form
 		{
 			try
 			{
-				dfx();
+				ReleaseResources();
 			}
 			finally
 			{

@@ -38,7 +38,7 @@ public static unsafe partial class Module1
     /// <summary>
     /// A text buffer of n bytes, each set to c.
     /// </summary>
-    public static void* cwn(int c, int n)
+    public static void* CharBuf_New(int c, int n)
     {
         byte* b = (byte*)@new((uint)n);
         for (int i = 0; i < n; i++) b[i] = (byte)c;
@@ -48,7 +48,7 @@ public static unsafe partial class Module1
     /// <summary>
     /// Releases FC's buffers; with bit 1 of i_Flag set FC itself is freed too and null returned.
     /// </summary>
-    public static void* cwn(FuelCalc* FC, uint i_Flag)
+    public static void* FuelCalc_Delete(FuelCalc* FC, uint i_Flag)
     {
         FuelCalc_Release(FC);
         if ((i_Flag & 1u) == 0) return FC;

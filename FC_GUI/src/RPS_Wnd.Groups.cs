@@ -55,7 +55,7 @@ public partial class RPS_Wnd
             if (s[0] != s_Grp) continue;
             for (int j = 0; j < 5; j++)
             {
-                cr[j] = (sbyte*)Module1.cwn(0, Encoding.Default.GetByteCount(s[j]) + 1);
+                cr[j] = (sbyte*)Module1.CharBuf_New(0, Encoding.Default.GetByteCount(s[j]) + 1);
                 Module1._StrToChar(s[j], cr[j]);
             }
             GrpGrid_PutRow(cr[0], cr[1], cr[2], cr[3], cr[4]);

@@ -120,7 +120,7 @@ public unsafe class SimulationTests
         FC->i_ThinMethod = 2; FC->f_ThinCriVal = 80f;
         Module1.FC_Run(FC, s_Data);
         Assert.Equal(80f, FC->fr_BA[1], 1);
-        Module1.cwn(FC, 1u);
+        Module1.FuelCalc_Delete(FC, 1u);
     }
 
     [Fact]
@@ -145,7 +145,7 @@ public unsafe class SimulationTests
         FC->f_PruneHgt = 20f;
         Module1.FC_Run(FC, s_Data);
         Assert.Equal(20f, FC->a_Tree[0].f_CrownBasePost);
-        Module1.cwn(FC, 1u);
+        Module1.FuelCalc_Delete(FC, 1u);
     }
 
     [Fact]
@@ -162,7 +162,7 @@ public unsafe class SimulationTests
         foreach (int c in new[] { Module1.iL_10Hr, Module1.iL_100Hr, Module1.iL_Snd1, Module1.iL_Snd1 + 4, Module1.iL_Rot1, Module1.iL_Duff })
             Assert.True(dry[c] > wet[c]);
         Assert.Equal((83.7 - 0.426 * 130) / 100, wet[Module1.iL_Duff], 6);
-        Module1.cwn(FC, 1u);
+        Module1.FuelCalc_Delete(FC, 1u);
 
         double f_Prev = 0;
         foreach (double f_Sc in new[] { 10.0, 30.0, 45.0, 60.0 })

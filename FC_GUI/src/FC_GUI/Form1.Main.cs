@@ -447,7 +447,7 @@ namespace FC_GUI
 
         /// <summary>
         /// Frees any previous plot file type buffer and allocates a new one of 8 bytes through
-        /// Module1.cwn. This keeps repeated calls from leaking the old buffer. The 8 bytes are
+        /// Module1.CharBuf_New. This keeps repeated calls from leaking the old buffer. The 8 bytes are
         /// copied into cFN, which is then discarded. Always returns 1.
         /// </summary>
         unsafe public int Plot_Buffer_Setup()
@@ -460,13 +460,13 @@ namespace FC_GUI
             {
 
                 Module1.delete((void*)cr_PltFilTyp);
-                // Nulled right after delete so that a later call, or dgg, does not see a pointer
-                // to freed memory through this check.
+                // Nulled right after delete so that a later call, or ReleaseResources, does not see a
+                // pointer to freed memory through this check.
                 cr_PltFilTyp = null;
 
             }
 
-            cr_PltFilTyp = (sbyte*)Module1.cwn(0, 8);
+            cr_PltFilTyp = (sbyte*)Module1.CharBuf_New(0, 8);
 
             byte[] cFN = new byte[8];
 
@@ -484,7 +484,7 @@ namespace FC_GUI
         unsafe ~Form1()
         {
 
-            dgg();
+            ReleaseResources();
           
         }
 
@@ -494,9 +494,9 @@ namespace FC_GUI
 
         /// <summary>
         /// Releases the designer components and the native allocations: the plot type buffer, FC
-        /// through Module1.cwn with argument 1, and a_FcNES.
+        /// through Module1.FuelCalc_Delete with argument 1, and a_FcNES.
         /// </summary>
-        unsafe private void dgg()
+        unsafe private void ReleaseResources()
         {
 
 
@@ -512,7 +512,7 @@ namespace FC_GUI
             // No null check here, and the field is not cleared, unlike in Plot_Buffer_Setup.
             Module1.delete((void*)cr_PltFilTyp);
 
-            if (FC != null) Module1.cwn(FC, 1u);
+            if (FC != null) Module1.FuelCalc_Delete(FC, 1u);
             
             Module1.delete((void*)a_FcNES);
 

@@ -68,7 +68,7 @@ namespace FC_GUI
                 MessageBox.Show("Input '" + s_Bad + "' is empty or not a number - no run.", "FuelCalc");
                 return 0;
             }
-            if (FC != null) Module1.cwn(FC, 1u);
+            if (FC != null) Module1.FuelCalc_Delete(FC, 1u);
             FC = Module1.FuelCalc_New();
 
             TextBox[] tr_Pre = Plt_PreBoxes();

@@ -35,7 +35,7 @@ namespace FC_GUI
             if (i_Ask == 1 && System.IO.File.Exists(_txOutFN.Text))
             {
                 s = "The output file " + _txOutFN.Text + " exists - overwrite it?";
-                sbyte* cr = (sbyte*)cwn(0, 4 * s.Length + 1);
+                sbyte* cr = (sbyte*)CharBuf_New(0, 4 * s.Length + 1);
                 _StrToChar(s, cr);
                 int i_Yes = MessageBoxYN(cr);
                 delete(cr);
@@ -99,7 +99,7 @@ namespace FC_GUI
                 else
                 {
                     Put_Output(form1.FC, form1.a_FcNES, s_Plot, fh_Out);
-                    sbyte* cr_Plot = (sbyte*)cwn(0, 4 * s_Plot.Length + 1);
+                    sbyte* cr_Plot = (sbyte*)CharBuf_New(0, 4 * s_Plot.Length + 1);
                     _StrToChar(s_Plot, cr_Plot);
                     Put_OutputEmi(form1.FC, iX, cr_Plot, fbc->r_CANOPYPct > 0);
                     delete(cr_Plot);
@@ -285,5 +285,5 @@ public unsafe struct c_FBC
 }
 public static unsafe partial class Module1
 {
-    public static void* cwm(c_FBC* fbc, uint i_Flag) { if ((i_Flag & 1u) == 0) return fbc; delete(fbc); return null; }
+    public static void* FBC_Delete(c_FBC* fbc, uint i_Flag) { if ((i_Flag & 1u) == 0) return fbc; delete(fbc); return null; }
 }

@@ -319,7 +319,7 @@ namespace FC_GUI
         }
 
         //========================================================
-        private void dgf()
+        private void ReleaseResources()
         {
             {
                 if (components != null)
@@ -329,15 +329,14 @@ namespace FC_GUI
             }
 
             {
-                // The native block is passed to cwm only when non-null, but a_Moist is handed to
-                // delete without a null check, so whatever delete does with a null pointer applies
+                // The native block is passed to FBC_Delete only when non-null, but a_Moist is handed
+                // to delete without a null check, so whatever delete does with a null pointer applies
                 // here.
                 unsafe
                 {
-                    c_FBC* fbcd = fbc;
-                    if (fbcd != null)
+                    if (fbc != null)
                     {
-                        void* pv= cwm(fbcd, 1u);
+                        FBC_Delete(fbc, 1u);
                     }
                     delete(a_Moist);
                 }
@@ -687,18 +686,19 @@ namespace FC_GUI
 
 
         /// <summary>
-        /// With d true, component and native cleanup run in dgf and base.Dispose(true) still runs
-        /// through finally if dgf throws; with d false only the base class is told to release, so
-        /// the native block and moisture buffer are not freed on that path.
+        /// With disposing true, component and native cleanup run in ReleaseResources and
+        /// base.Dispose(true) still runs through finally if ReleaseResources throws; with disposing
+        /// false only the base class is told to release, so the native block and moisture buffer are
+        /// not freed on that path.
         /// </summary>
         protected override void Dispose(
-          [MarshalAs(UnmanagedType.U1)] bool d)
+          bool disposing)
         {
-            if (d)
+            if (disposing)
             {
                 try
                 {
-                    dgf();
+                    ReleaseResources();
                 }
                 finally
                 {
