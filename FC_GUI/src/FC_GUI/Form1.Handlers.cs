@@ -164,8 +164,7 @@ namespace FC_GUI
         /// 10-hour, 1000-hour and duff boxes in that order; for example, "Dry" gives 10, 15 and 40.
         /// </summary>
         public void _cmBroadBurnMoisture_SelectedIndexChanged( object sender, EventArgs e ) {
-            string s = null;
-            s = _cmBroadBurnMoisture.Text;
+            string s = _cmBroadBurnMoisture.Text;
             if( s == "VeryDry" ) {
                 _txBroBurMoi10hr.Text = "6";
                 _txBroBurMoi1kHr.Text = "10";
@@ -515,8 +514,7 @@ namespace FC_GUI
         /// A new About window is created on each click, so repeated clicks open separate windows.
         /// </summary>
         public void aboutToolStripMenuItem_Click( object sender, EventArgs e ) {
-            About_Frm frm = null;
-            frm= new About_Frm();
+            About_Frm frm = new About_Frm();
             frm.Show();
             frm.BringToFront();
         }
@@ -561,8 +559,7 @@ namespace FC_GUI
         /// _gbEmis is visible only while _rbEmisDef is unchecked.
         /// </summary>
         public void _rbEmisDef_CheckedChanged( object sender, EventArgs e ) {
-            bool b = true;
-            if( _rbEmisDef.Checked == b ) {
+            if( _rbEmisDef.Checked ) {
                 _gbEmis.Hide();
             } else {
                 _gbEmis.Show();
@@ -578,8 +575,7 @@ namespace FC_GUI
         /// checked, otherwise Rep_EmissionsCSV_Exp.
         /// </summary>
         public void emissionSummarycsvToolStripMenuItem_Click( object sender, EventArgs e ) {
-            bool b = true;
-            if( _rbEmisDef.Checked == b ) {
+            if( _rbEmisDef.Checked ) {
                 Rep_EmissionsCSV_Def();
             } else {
                 Rep_EmissionsCSV_Exp();

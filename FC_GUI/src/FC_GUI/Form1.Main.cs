@@ -393,12 +393,10 @@ namespace FC_GUI
         {
 
 
-            String s_Title;
          InitializeComponent();
 
 
-            s_Title = "FuelCalc " +   Form_Main_Rev;
-            this.Text = s_Title;
+            this.Text = "FuelCalc " +   Form_Main_Rev;
 
             // Fixes the main window height to 1025 pixels after the designer layout has been
             // applied.
@@ -421,10 +419,7 @@ namespace FC_GUI
 
             cf = new Color_Form(1,1,s_UserFolder);
             a_FcNES = FcNES_New();
-            unsafe
-            {
-                nex_frm = new Nex_Frm(a_FcNES);
-            }
+            nex_frm = new Nex_Frm(a_FcNES);
             Show_Form();
           
 
@@ -447,8 +442,8 @@ namespace FC_GUI
 
         /// <summary>
         /// Frees any previous plot file type buffer and allocates a new one of 8 bytes through
-        /// Module1.CharBuf_New. This keeps repeated calls from leaking the old buffer. The 8 bytes are
-        /// copied into cFN, which is then discarded. Always returns 1.
+        /// Module1.CharBuf_New. This keeps repeated calls from leaking the old buffer. Always returns
+        /// 1.
         /// </summary>
         unsafe public int Plot_Buffer_Setup()
         {
@@ -459,7 +454,7 @@ namespace FC_GUI
             if (cr_PltFilTyp != null)
             {
 
-                Module1.delete((void*)cr_PltFilTyp);
+                Module1.delete(cr_PltFilTyp);
                 // Nulled right after delete so that a later call, or ReleaseResources, does not see a
                 // pointer to freed memory through this check.
                 cr_PltFilTyp = null;
@@ -468,11 +463,7 @@ namespace FC_GUI
 
             cr_PltFilTyp = (sbyte*)Module1.CharBuf_New(0, 8);
 
-            byte[] cFN = new byte[8];
-
-             Marshal.Copy((IntPtr)cr_PltFilTyp, cFN, 0, 8);
-            int iRet = 1;
-            return iRet;
+            return 1;
         }
 
 
@@ -510,11 +501,11 @@ namespace FC_GUI
 
 
             // No null check here, and the field is not cleared, unlike in Plot_Buffer_Setup.
-            Module1.delete((void*)cr_PltFilTyp);
+            Module1.delete(cr_PltFilTyp);
 
             if (FC != null) Module1.FuelCalc_Delete(FC, 1u);
             
-            Module1.delete((void*)a_FcNES);
+            Module1.delete(a_FcNES);
 
 
         }
@@ -530,8 +521,7 @@ namespace FC_GUI
 
             Module1.fclose(fh_PWF);
 
-            int iRet = iN;
-            return iRet;
+            return iN;
         }
 
 
@@ -552,10 +542,7 @@ namespace FC_GUI
 
             String s_Path, s_Temp;
 
-            s_Path = null;
-            s_Temp = "";
-            s_Path = "";
-            s_Temp = _txPrjFilNam.Text.ToString();
+            s_Temp = _txPrjFilNam.Text;
             if (s_Temp == "")
             {
 
@@ -582,10 +569,7 @@ namespace FC_GUI
 
             String s_Path, s_Temp;
 
-            s_Path = null;
-            s_Temp = "";
-            s_Path = "";
-            s_Temp = this._txPltFilNam.Text.ToString();
+            s_Temp = this._txPltFilNam.Text;
             if (s_Temp == "")
             {
 
@@ -613,11 +597,9 @@ namespace FC_GUI
         public String Prj_GetFileName()
         {
 
-            String s_PN = null;
-            String s_FN = null;
             String s_FN_Only = null;
 
-            s_PN = this._txPrjFilNam.Text.ToString();
+            String s_PN = this._txPrjFilNam.Text;
             if (s_PN == "")
             {
 
@@ -626,8 +608,7 @@ namespace FC_GUI
             }
             else
             {
-                s_FN = Path.GetFileName(s_PN);
-                s_FN_Only = s_FN;
+                s_FN_Only = Path.GetFileName(s_PN);
 
             }
 
@@ -643,13 +624,10 @@ namespace FC_GUI
 
 
 
-            String s_PFN = null;
-
-            s_PFN = this._txPltFilNam.Text.ToString();
+            String s_PFN = this._txPltFilNam.Text;
             Module1._StrToChar(s_PFN, cr_PFN);
 
-            String s_Ret = s_PFN;
-            return s_Ret;
+            return s_PFN;
 
         }
 
@@ -685,7 +663,7 @@ namespace FC_GUI
             // GetRowState returns a flags value, so the Selected bit is masked out instead of
             // compared for equality.
             int test = (int)dataGridView1.Rows.GetRowState(iX);
-            int temp = (int)(test & (int)DataGridViewElementStates.Selected);
+            int temp = test & (int)DataGridViewElementStates.Selected;
             int state;
 
             if (temp != 0) state = 1;
@@ -704,13 +682,13 @@ namespace FC_GUI
         public void FuelGraph(float TS, float PS, float BBC, float Pre)
         {
 
-            graphForm._chFuels.Series["Series1"].Points.AddY((double)Pre);
+            graphForm._chFuels.Series["Series1"].Points.AddY(Pre);
 
             float f_Tp = (float)((double)Pre + TS + PS);
 
-            graphForm._chFuels.Series["Series2"].Points.AddY((double)f_Tp);
+            graphForm._chFuels.Series["Series2"].Points.AddY(f_Tp);
 
-            graphForm._chFuels.Series["Series3"].Points.AddY((double)BBC);
+            graphForm._chFuels.Series["Series3"].Points.AddY(BBC);
 
 
 
@@ -725,9 +703,7 @@ namespace FC_GUI
         {
 
 
-            String s_Val = null;
-
-            s_Val = _cbThinning.Text;
+            String s_Val = _cbThinning.Text;
 
             if (s_Val == "CanopyBulkDensity")
                 _txThinCriVal.Text = "0.012";
@@ -755,10 +731,9 @@ namespace FC_GUI
             Hx.richTextBox1.LoadFile(s_FN);
 
             Hx.Show();
-            int iRet = 1;
 
 
-            return iRet;
+            return 1;
 
         } // Load File Form
 
@@ -784,10 +759,7 @@ namespace FC_GUI
             if (Path.DirectorySeparatorChar == '/') Process.Start("xdg-open", "\"" + s_FN.Replace("\\", "/") + "\""); else Process.Start(s_FN);
 
 
-            int iRet = 1;
-
-
-            return iRet;
+            return 1;
 
         }
 
@@ -806,18 +778,15 @@ namespace FC_GUI
 
 
 
-            iAlpha = (int)((iVal >> 24) & 0x00FF);
-            iRed = (int)((iVal >> 16) & 0x000000FF);
-            iGreen = (int)((iVal >> 8) & 0x000000FF);
-            iBlue = (int)((iVal) & 0x000000FF);
-
-
-            Color iRet = System.Drawing.Color.FromArgb(iAlpha, iRed, iGreen, iBlue);
+            iAlpha = (iVal >> 24) & 0x00FF;
+            iRed = (iVal >> 16) & 0x000000FF;
+            iGreen = (iVal >> 8) & 0x000000FF;
+            iBlue = (iVal) & 0x000000FF;
 
 
 
 
-            return iRet;
+            return System.Drawing.Color.FromArgb(iAlpha, iRed, iGreen, iBlue);
 
 
         }

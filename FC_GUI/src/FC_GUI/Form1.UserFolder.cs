@@ -26,9 +26,6 @@ namespace FC_GUI
 
             s_Lines = null;
 
-            s_Release = null;
-            s_FileN = null;
-
             // To get where the exe was executed from
             s_Temp = System.Windows.Forms.Application.StartupPath;
             // To added the FileName
@@ -126,8 +123,7 @@ namespace FC_GUI
 
             this.s_UserFolder = s_FileN;
 
-            int iRet = 1;
-            return iRet;
+            return 1;
 
         }
 

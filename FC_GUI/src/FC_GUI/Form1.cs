@@ -18,9 +18,6 @@ namespace FC_GUI
         public int Nex_RegDLL()
         {
 
-            bool blnUnRegistered = true;
-
-
             Process regsvr32 = null;
             String s_FN, s_Param;
 
@@ -52,20 +49,15 @@ namespace FC_GUI
 
 
             int returnCode = regsvr32.ExitCode;
-            // blnUnRegistered is always true, so this fails when Start returned false or the exit
-            // code is non-zero.
-            if ((returnCode != 0) || blnStarted != blnUnRegistered)
+            // Fails when Start returned false or the exit code is non-zero.
+            if ((returnCode != 0) || !blnStarted)
             {
                 regsvr32.Close();
                 return 0;
             }
             regsvr32.Close();
 
-            IDisposable disp = regsvr32 as IDisposable;
-            if (disp != null)
-            {
-                disp.Dispose();
-            }
+            regsvr32.Dispose();
             return 1;
         }
 

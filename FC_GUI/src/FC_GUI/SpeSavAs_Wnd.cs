@@ -105,13 +105,11 @@ namespace FC_GUI
         /// </summary>
         public void _lbGrpNam_DoubleClick( object sender, EventArgs e )
         {
-            string s;
             if( _lbGrpNam.SelectedItem == null )
             {
                 return;
             }
-            s = _lbGrpNam.SelectedItem.ToString();
-            this._txGrpNam.Text = s;
+            this._txGrpNam.Text = _lbGrpNam.SelectedItem.ToString();
         }
 
         public ComboBox _cb_SpeGrpNam;

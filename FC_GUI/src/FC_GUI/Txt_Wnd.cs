@@ -100,7 +100,7 @@ namespace FC_GUI
         {
             // s_Text is set before Close because FormClosing runs inside Close and keeps the text
             // only when b_OK is true.
-            this.s_Text = this._txText.Text.ToString();
+            this.s_Text = this._txText.Text;
             b_OK = true;
             Close();
         }
@@ -118,13 +118,12 @@ namespace FC_GUI
         /// </summary>
         public void Txt_Wnd_FormClosing( object sender, FormClosingEventArgs e )
         {
-            bool b = true;
-            if( b_Cancel == b )
+            if( b_Cancel )
             {
                 s_Text = "";
                 return;
             }
-            if( b_OK != b )
+            if( !b_OK )
             {
                 b_Cancel = true;
                 s_Text = "";
