@@ -44,7 +44,6 @@ public partial class Color_Form :Form
 
     public int Init()
     {
-        int returnVal = 0;
 	    int i, arraySize;
 
         // Sixteen custom colour slots for ColorDialog, all starting as white.
@@ -64,8 +63,7 @@ public partial class Color_Form :Form
 	    ig = -1;
 	    ir = -1;
 
-        returnVal = 1;
-	    return returnVal;
+	    return 1;
     }
     /// <summary>
     /// Writes the primary scheme, which must stay equal to the values in Set_PrimaryColor and
@@ -384,7 +382,7 @@ public partial class Color_Form :Form
     {
 	
     }
-    protected  override void Dispose([System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.U1)] bool disposing)
+    protected  override void Dispose(bool disposing)
     {
             if (disposing)
             {

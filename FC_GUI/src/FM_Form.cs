@@ -279,9 +279,6 @@ public partial class FM_Form : Form
         String s_FilePath;
         Help_Form form_help;    // instance of help form
 
-        s_FilePath =  null;
-        form_help = null;
-
         form_help= new Help_Form();
 
         // The help file must sit beside the executable and be RTF, or LoadFile throws. Each click

@@ -161,16 +161,13 @@ namespace FC_GUI
            FuelCalc* fc,
            int    iX,
             sbyte* cr_Plot,
-            [MarshalAs(UnmanagedType.U1)] bool b_EmiCod)
+            bool b_EmiCod)
         {
-            int ret_val;
-
             // Emissions output is skipped entirely when i_EmiCalc is 0, yet 1 is still returned,
             // so callers cannot tell a skipped plot from a written one.
             if (fbc->i_EmiCalc == 0)
             {
-                ret_val = 1;
-                return ret_val;
+                return 1;
             }
 
             // The column header goes out only for the first line (iX of 0); callers must pass a
@@ -196,8 +193,7 @@ namespace FC_GUI
                   cr_Plot);
             }
 
-            ret_val = 1;
-            return ret_val;
+            return 1;
         }
 
         //=======================================================
@@ -244,9 +240,6 @@ namespace FC_GUI
             fN_posCBD = 0.0f;
             fN_preCBD = 0.0f;
 
-            // fN is cleared a second time here; removing either line changes nothing.
-            fN = 0.0f;
-
             fA_preCBH = 0.0f;
             fN_preCBH = 0.0f;
 
@@ -289,21 +282,17 @@ namespace FC_GUI
         //=============================================================
         public int CloseWnd()
         {
-            int ret_val;
-
-            ret_val = 1;
-            return ret_val;
+            return 1;
         }
 
         //=============================================================
         public unsafe int MessageBoxYN(sbyte* cr)
         {
             int ret_val;
-            string s= null;
 
             // The native plot text becomes a managed string here; cr must point to text _CharToStr
             // can read.
-            s = _CharToStr(cr);
+            string s = _CharToStr(cr);
 
             DialogResult m = MessageBox.Show(s, "FuelCalc", MessageBoxButtons.YesNo);
             if (m == DialogResult.Yes)
