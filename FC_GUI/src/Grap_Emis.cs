@@ -201,14 +201,13 @@ public unsafe partial class Grap_Emis : Form
 	/// </summary>
 	public int DrawGraph()
 	{
-		int num = 0;
 		// With no samples, the 3D view is reset to face-on and the up-downs are set to match.
 		if (i_Cnt == 0)
 		{
-			_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Inclination = num;
-			_upInclination.Value = (decimal)num;
-			_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Rotation = num;
-			_udRotation.Value = (decimal)num;
+			_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Inclination = 0;
+			_upInclination.Value = 0;
+			_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Rotation = 0;
+			_udRotation.Value = 0;
 		}
 		_chGrap_Emis.Series["PM25"].Points.Clear();
 		_chGrap_Emis.Series["PM10"].Points.Clear();
@@ -228,15 +227,15 @@ public unsafe partial class Grap_Emis : Form
 		_chGrap_Emis.Series["Intensity"].Points.AddXY(0.0, 0.0);
 		// Sample 0 is still plotted when i_Cnt is 0, so the buffers must exist. Init_Emis sets it
 		// to 0.
-		float num2 = 1f;
-		_chGrap_Emis.Series["PM25"].Points.AddXY(num2, *fr_PM25);
-		_chGrap_Emis.Series["PM10"].Points.AddXY(num2, *fr_PM10);
-		_chGrap_Emis.Series["CH4"].Points.AddXY(num2, *fr_CH4);
-		_chGrap_Emis.Series["CO2"].Points.AddXY(num2, *fr_CO2);
-		_chGrap_Emis.Series["CO"].Points.AddXY(num2, *fr_CO);
-		_chGrap_Emis.Series["NOX"].Points.AddXY(num2, *fr_NOX);
-		_chGrap_Emis.Series["SO2"].Points.AddXY(num2, *fr_SO2);
-		_chGrap_Emis.Series["Intensity"].Points.AddXY(num2, *fr_Int);
+		float f_X = 1f;
+		_chGrap_Emis.Series["PM25"].Points.AddXY(f_X, *fr_PM25);
+		_chGrap_Emis.Series["PM10"].Points.AddXY(f_X, *fr_PM10);
+		_chGrap_Emis.Series["CH4"].Points.AddXY(f_X, *fr_CH4);
+		_chGrap_Emis.Series["CO2"].Points.AddXY(f_X, *fr_CO2);
+		_chGrap_Emis.Series["CO"].Points.AddXY(f_X, *fr_CO);
+		_chGrap_Emis.Series["NOX"].Points.AddXY(f_X, *fr_NOX);
+		_chGrap_Emis.Series["SO2"].Points.AddXY(f_X, *fr_SO2);
+		_chGrap_Emis.Series["Intensity"].Points.AddXY(f_X, *fr_Int);
 		for (int i = 1; i < i_Cnt; i++)
 		{
 			// A negative PM25 value ends the data for all series, even if i_Cnt is larger.
@@ -244,18 +243,18 @@ public unsafe partial class Grap_Emis : Form
 			{
 				break;
 			}
-			num2 += 0.25f;
-			_chGrap_Emis.Series["PM25"].Points.AddXY(num2, fr_PM25[i]);
-			_chGrap_Emis.Series["PM10"].Points.AddXY(num2, fr_PM10[i]);
-			_chGrap_Emis.Series["CH4"].Points.AddXY(num2, fr_CH4[i]);
-			_chGrap_Emis.Series["CO2"].Points.AddXY(num2, fr_CO2[i]);
-			_chGrap_Emis.Series["CO"].Points.AddXY(num2, fr_CO[i]);
-			_chGrap_Emis.Series["NOX"].Points.AddXY(num2, fr_NOX[i]);
-			_chGrap_Emis.Series["SO2"].Points.AddXY(num2, fr_SO2[i]);
-			_chGrap_Emis.Series["Intensity"].Points.AddXY(num2, fr_Int[i]);
+			f_X += 0.25f;
+			_chGrap_Emis.Series["PM25"].Points.AddXY(f_X, fr_PM25[i]);
+			_chGrap_Emis.Series["PM10"].Points.AddXY(f_X, fr_PM10[i]);
+			_chGrap_Emis.Series["CH4"].Points.AddXY(f_X, fr_CH4[i]);
+			_chGrap_Emis.Series["CO2"].Points.AddXY(f_X, fr_CO2[i]);
+			_chGrap_Emis.Series["CO"].Points.AddXY(f_X, fr_CO[i]);
+			_chGrap_Emis.Series["NOX"].Points.AddXY(f_X, fr_NOX[i]);
+			_chGrap_Emis.Series["SO2"].Points.AddXY(f_X, fr_SO2[i]);
+			_chGrap_Emis.Series["Intensity"].Points.AddXY(f_X, fr_Int[i]);
 		}
 		// One minute past the last plotted x, truncated to an int.
-		i_Minutes = (int)(num2 + 1f);
+		i_Minutes = (int)(f_X + 1f);
 		SeriesOnOff();
 		return 1;
 	}
@@ -375,26 +374,25 @@ public unsafe partial class Grap_Emis : Form
 	{
 		_chGrap_Emis.ChartAreas["ChartArea1"].AxisX.Maximum = X;
 		_chGrap_Emis.ChartAreas["ChartArea1"].AxisX.Minimum = 0.0;
-		float num;
+		float f_Iv;
 		// X tick spacing is 2 below 10, 5 from 10 to 40, and 10 above that. For X = 30 the
 		// interval is 5.
 		if (X < 10)
 		{
-			num = 2f;
+			f_Iv = 2f;
 		}
 		else if (X <= 40)
 		{
-			num = 5f;
+			f_Iv = 5f;
 		}
 		else
 		{
-			num = 10f;
+			f_Iv = 10f;
 		}
-		_chGrap_Emis.ChartAreas["ChartArea1"].AxisX.Interval = num;
+		_chGrap_Emis.ChartAreas["ChartArea1"].AxisX.Interval = f_Iv;
 		_chGrap_Emis.ChartAreas["ChartArea1"].AxisY.Minimum = 0.0;
 		_chGrap_Emis.ChartAreas["ChartArea1"].AxisY.Maximum = Y;
-		float num2 = Module1._AxisY_Interal(Y);
-		_chGrap_Emis.ChartAreas["ChartArea1"].AxisY.Interval = num2;
+		_chGrap_Emis.ChartAreas["ChartArea1"].AxisY.Interval = Module1._AxisY_Interal(Y);
 	}
 
 	/// <summary>
@@ -402,25 +400,17 @@ public unsafe partial class Grap_Emis : Form
 	/// </summary>
 	public void Init_Emis()
 	{
-		float* ptr = (float*)Module1.@new(4000u);
-		fr_PM25 = ptr;
-		float* ptr2 = (float*)Module1.@new(4000u);
-		fr_PM10 = ptr2;
-		float* ptr3 = (float*)Module1.@new(4000u);
-		fr_CH4 = ptr3;
-		float* ptr4 = (float*)Module1.@new(4000u);
-		fr_CO2 = ptr4;
-		float* ptr5 = (float*)Module1.@new(4000u);
-		fr_CO = ptr5;
-		float* ptr6 = (float*)Module1.@new(4000u);
-		fr_NOX = ptr6;
-		float* ptr7 = (float*)Module1.@new(4000u);
-		fr_SO2 = ptr7;
-		float* ptr8 = (float*)Module1.@new(4000u);
-		fr_Int = ptr8;
+		fr_PM25 = (float*)Module1.@new(4000u);
+		fr_PM10 = (float*)Module1.@new(4000u);
+		fr_CH4 = (float*)Module1.@new(4000u);
+		fr_CO2 = (float*)Module1.@new(4000u);
+		fr_CO = (float*)Module1.@new(4000u);
+		fr_NOX = (float*)Module1.@new(4000u);
+		fr_SO2 = (float*)Module1.@new(4000u);
+		fr_Int = (float*)Module1.@new(4000u);
 		i_Cnt = 0;
 		i_Minutes = 0;
-		for (int i = 0; i < 1000; i++)
+		for (int i = 0; i < Module1.N_EMISER; i++)
 		{
 			fr_PM25[i] = 0f;
 			fr_PM10[i] = 0f;
@@ -449,17 +439,17 @@ public unsafe partial class Grap_Emis : Form
 
 	public Grap_Emis()
 	{
-		bool flag = false;
+		bool b_Built = false;
 		try
 		{
 			InitializeComponent();
 			Init_Emis();
-			flag = true;
+			b_Built = true;
 		}
 		finally
 		{
 			// If the form fails to build, it is disposed here so no half-made form is kept.
-			if (!flag)
+			if (!b_Built)
 			{
 				base.Dispose(true);
 			}
@@ -474,11 +464,7 @@ public unsafe partial class Grap_Emis : Form
 	{
 		if (components != null)
 		{
-			IDisposable disposable = components;
-			if (disposable != null)
-			{
-				disposable.Dispose();
-			}
+			components.Dispose();
 		}
 		Module1.delete(fr_PM25);
 		Module1.delete(fr_PM10);
@@ -1078,13 +1064,7 @@ public unsafe partial class Grap_Emis : Form
 		label17.TabIndex = 55;
 		label17.Text = "Set Axis Limit";
 		toolTip1.SetToolTip(label17, "Enter an X or Y Axis limit\r\nand hit the Return key");
-		ToolStripItem[] array = new ToolStripItem[5];
-		array[0] = printToolStripMenuItem;
-		array[1] = printPreviewToolStripMenuItem;
-		array[2] = printPageSetupToolStripMenuItem;
-		array[3] = saveToFileToolStripMenuItem;
-		array[4] = saveToClipboardToolStripMenuItem;
-		_cmenuEmisGraph.Items.AddRange(array);
+		_cmenuEmisGraph.Items.AddRange(new ToolStripItem[] { printToolStripMenuItem, printPreviewToolStripMenuItem, printPageSetupToolStripMenuItem, saveToFileToolStripMenuItem, saveToClipboardToolStripMenuItem });
 		_cmenuEmisGraph.Name = "_cmenuEmisGraph";
 		_cmenuEmisGraph.Size = new Size(162, 114);
 		_cmenuEmisGraph.MouseClick += _cmenuEmisGraph_MouseClick;
@@ -1234,37 +1214,35 @@ public unsafe partial class Grap_Emis : Form
 
 	public void numericUpDown1_ValueChanged(object sender, EventArgs e)
 	{
-		int num = (int)_udRotation.Value;
+		int i_Rot = (int)_udRotation.Value;
 		// The up-down steps 5 past ±180, so ±185 wraps to the opposite side. Setting Value again
 		// raises this handler once more with an in-range value, which changes nothing.
-		if (num == -185)
+		if (i_Rot == -185)
 		{
-			num = 180;
+			i_Rot = 180;
 		}
-		if (num == 185)
+		if (i_Rot == 185)
 		{
-			num = -180;
+			i_Rot = -180;
 		}
-		_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Rotation = num;
-		decimal value = (decimal)num;
-		_udRotation.Value = value;
+		_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Rotation = i_Rot;
+		_udRotation.Value = i_Rot;
 	}
 
 	public void _upInclination_ValueChanged(object sender, EventArgs e)
 	{
-		int num = (int)_upInclination.Value;
+		int i_Incl = (int)_upInclination.Value;
 		// The same wrap for inclination: ±95 becomes ∓90.
-		if (num == -95)
+		if (i_Incl == -95)
 		{
-			num = 90;
+			i_Incl = 90;
 		}
-		if (num == 95)
+		if (i_Incl == 95)
 		{
-			num = -90;
+			i_Incl = -90;
 		}
-		_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Inclination = num;
-		decimal value = (decimal)num;
-		_upInclination.Value = value;
+		_chGrap_Emis.ChartAreas["ChartArea1"].Area3DStyle.Inclination = i_Incl;
+		_upInclination.Value = i_Incl;
 	}
 
 	public void textBox1_TextChanged(object sender, EventArgs e)
@@ -1320,13 +1298,11 @@ public unsafe partial class Grap_Emis : Form
 		{
 			return;
 		}
-		Size size = _chGrap_Emis.Size;
-		int num = size.Width;
-		Size size2 = _chGrap_Emis.Size;
-		int num2 = size2.Height;
-		num /= 2;
-		num2 /= 2;
-		_cmenuEmisGraph.Show(_chGrap_Emis, num, num2);
+		int x = _chGrap_Emis.Size.Width;
+		int y = _chGrap_Emis.Size.Height;
+		x /= 2;
+		y /= 2;
+		_cmenuEmisGraph.Show(_chGrap_Emis, x, y);
 	}
 
 	protected override void Dispose(bool disposing)

@@ -129,7 +129,7 @@ public unsafe int Update(FuelCalc* FC, string s_Pth)
 	}
 	else
 	{
-		f_Max = (float)(int)(f_Max + 2.0);
+		f_Max = (int)(f_Max + 2.0);
 	}
 
 	if (f_MaxXAxis < 0.0)
@@ -186,7 +186,7 @@ public void FuelGraph(float TS, float PS, float BBC, float Pre)
 	_chFuels.Series["Series1"].Points.AddY(Pre);
 	float s = (float)((double)Pre + (double)TS + PS);
 	_chFuels.Series["Series2"].Points.AddY(s);
-	_chFuels.Series["Series3"].Points.AddY((float)((double)s - (double)BBC));
+	_chFuels.Series["Series3"].Points.AddY((float)(s - BBC));
 }
 
 public float GraphFineFuel(float f_Pre, float f_ThinSlash, float f_PrunSlash, float f_ToPile, float f_Post)
@@ -199,8 +199,7 @@ public float GraphFineFuel(float f_Pre, float f_ThinSlash, float f_PrunSlash, fl
 	{
 		s = sp;
 	}
-	float sps = (float)((double)sp - (double)f_ToPile);
-	_chFuels.Series["Series3"].Points.AddY(sps);
+	_chFuels.Series["Series3"].Points.AddY((float)(sp - f_ToPile));
 	_chFuels.Series["Series4"].Points.AddY(f_Post);
 	if (f_Post > s)
 	{
@@ -219,8 +218,7 @@ public float GraphCoarseFuel(float f_Pre, float f_ThinSlash, float f_PrunSlash, 
 	{
 		s = sp;
 	}
-	float f1 = (float)((double)sp - (double)f_ToPile);
-	_chFuels1kHr.Series["Series3"].Points.AddY(f1);
+	_chFuels1kHr.Series["Series3"].Points.AddY((float)(sp - f_ToPile));
 	_chFuels1kHr.Series["Series4"].Points.AddY(f_Post);
 	if (f_Post > s)
 	{
@@ -239,7 +237,7 @@ public void ClearStandWatch()
 
 public unsafe void StandWatch_CBC()
 {
-	float* f_Values = null;
+	float* fr_Values = null;
 	string s_Format;
 	string s_YAxis = null;
 	string s_Select;
@@ -257,23 +255,23 @@ public unsafe void StandWatch_CBC()
 	{
 		s_YAxis = "Square Feet Per Acre";
 		s_Format = "F1";
-		f_Values = fr_Basal;
+		fr_Values = fr_Basal;
 	}
 	else if (s_Select == "TreeDensity")
 	{
 		s_YAxis = "Trees Per Acre";
-		f_Values = fr_Density;
+		fr_Values = fr_Density;
 	}
 	else if (s_Select == "CanopyFuelLoad")
 	{
 		s_YAxis = "Tons Per Acre";
-		f_Values = fr_AvailFuel;
+		fr_Values = fr_AvailFuel;
 		s_Format = "F2";
 	}
 	else if (s_Select == "CanopyBulkDensity")
 	{
 		s_YAxis = "Kilograms per cubic meter";
-		f_Values = fr_CBD;
+		fr_Values = fr_CBD;
 		s_Format = "F3";
 	}
 	_chStandWatch.ChartAreas["ChartArea1"].AxisY.Title = s_YAxis;
@@ -284,11 +282,11 @@ public unsafe void StandWatch_CBC()
 		_chStandWatch.Series["Series2"].LabelFormat = s_Format;
 		if (i == 0)
 		{
-			_chStandWatch.Series["Series1"].Points.AddY(f_Values[i]);
+			_chStandWatch.Series["Series1"].Points.AddY(fr_Values[i]);
 		}
 		else
 		{
-			_chStandWatch.Series["Series2"].Points.AddY(f_Values[i]);
+			_chStandWatch.Series["Series2"].Points.AddY(fr_Values[i]);
 		}
 	}
 	iS_StandWatch = 1;
@@ -298,9 +296,7 @@ public unsafe void StandWatch_CBC()
 public int QuickReference()
 {
     string FuelQRef;
-    Help_Form FQHelp = null;
-	FuelQRef = (string)null;
-	FQHelp = new Help_Form();
+    Help_Form FQHelp = new Help_Form();
     FuelQRef = Application.StartupPath;
     FuelQRef = FuelQRef + "\\" + "FuelQuickRef.rtf";
     FQHelp.richTextBox1.LoadFile(FuelQRef);
@@ -350,10 +346,10 @@ private unsafe void ReleaseResources()
 	{
 		components.Dispose();
 	}
-	Module1.delete((void*)fr_Density);
-	Module1.delete((void*)fr_CBD);
-	Module1.delete((void*)fr_Basal);
-	Module1.delete((void*)fr_AvailFuel);
+	Module1.delete(fr_Density);
+	Module1.delete(fr_CBD);
+	Module1.delete(fr_Basal);
+	Module1.delete(fr_AvailFuel);
 }
 
 public void InitializeComponent()
@@ -1465,7 +1461,7 @@ public void saveToClipboardToolStripMenuItem_Click(object sender, EventArgs e)
 {
 }
 
-protected override void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
+protected override void Dispose(bool disposing)
 {
 	if (disposing)
 	{
