@@ -40,17 +40,17 @@ public partial class RPS_Wnd : Form
     /// </summary>
     public unsafe void GrpGrid_PutRow(sbyte* cr_Grp, sbyte* cr_Spe, sbyte* cr_Min, sbyte* cr_Max, sbyte* cr_Pri)
     {
-        int num = checked(_dgSpecies.Rows.Add(1));
-        _dgSpecies.Rows[num].Cells[0].Value = (object)Module1._CharToStr(cr_Spe);
-        _dgSpecies.Rows[num].Cells[1].Value = (object)Module1._CharToStr(cr_Min);
-        _dgSpecies.Rows[num].Cells[2].Value = (object)Module1._CharToStr(cr_Max);
-        _dgSpecies.Rows[num].Cells[3].Value = (object)Module1._CharToStr(cr_Pri);
-        _dgSpecies.Rows[num].Cells[4].Value = (object)Module1._CharToStr(cr_Grp);
+        int i_Row = _dgSpecies.Rows.Add(1);
+        _dgSpecies.Rows[i_Row].Cells[0].Value = Module1._CharToStr(cr_Spe);
+        _dgSpecies.Rows[i_Row].Cells[1].Value = Module1._CharToStr(cr_Min);
+        _dgSpecies.Rows[i_Row].Cells[2].Value = Module1._CharToStr(cr_Max);
+        _dgSpecies.Rows[i_Row].Cells[3].Value = Module1._CharToStr(cr_Pri);
+        _dgSpecies.Rows[i_Row].Cells[4].Value = Module1._CharToStr(cr_Grp);
     }
 
     public void GrpGrid_PutGrpName(int i, string s_GrpNam)
     {
-        _dgSpecies.Rows[i].Cells[4].Value = (object)s_GrpNam;
+        _dgSpecies.Rows[i].Cells[4].Value = s_GrpNam;
     }
 
     public void GrpLisBox_OptTT()
@@ -62,8 +62,7 @@ public partial class RPS_Wnd : Form
         _cbSpeGrp.Items.Clear();
         for (int index = 0; index < count; ++index)
         {
-            string text = _cbGrpNam.Items[index].ToString();
-            _cbSpeGrp.Items.Add((object)text);
+            _cbSpeGrp.Items.Add(_cbGrpNam.Items[index].ToString());
         }
         // Rebuilding drops "_None", so it is put back here.
         GrpLisBox_OptTTNone();
@@ -71,28 +70,28 @@ public partial class RPS_Wnd : Form
 
     public void GrpLisBox_OptTTDelete(string s_Del)
     {
-        int index1 = _dgvRetPri.CurrentCell.RowIndex;
-        int index2 = _dgvRetPri.CurrentCell.ColumnIndex;
+        int i_Row = _dgvRetPri.CurrentCell.RowIndex;
+        int i_Col = _dgvRetPri.CurrentCell.ColumnIndex;
         // Moves focus one column left off column 17 before that column's item list changes.
-        if (index2 == 17)
-            _dgvRetPri.CurrentCell = _dgvRetPri[index2 - 1, index1];
-        _cbSpeGrp.Items.Remove((object)s_Del);
-        int num = checked(_dgvRetPri.RowCount - 1);
+        if (i_Col == 17)
+            _dgvRetPri.CurrentCell = _dgvRetPri[i_Col - 1, i_Row];
+        _cbSpeGrp.Items.Remove(s_Del);
+        int i_Last = _dgvRetPri.RowCount - 1;
         // Stops one short of RowCount, so the last row is never checked.
-        for (int index3 = 0; index3 < num; ++index3)
+        for (int i = 0; i < i_Last; ++i)
         {
-            if (_dgvRetPri.Rows[index3].Cells[17].Value.ToString() == s_Del)
-                _dgvRetPri.Rows[index3].Cells[17].Value = (object)"_None";
+            if (_dgvRetPri.Rows[i].Cells[17].Value.ToString() == s_Del)
+                _dgvRetPri.Rows[i].Cells[17].Value = "_None";
         }
     }
 
-    public void GrpLisBox_OptTTAdd(string s_Del)
+    public void GrpLisBox_OptTTAdd(string s_Grp)
     {
-        int index1 = _dgvRetPri.CurrentCell.RowIndex;
-        int index2 = _dgvRetPri.CurrentCell.ColumnIndex;
-        if (index2 == 17)
-            _dgvRetPri.CurrentCell = _dgvRetPri[index2 - 1, index1];
-        _cbSpeGrp.Items.Add((object)s_Del);
+        int i_Row = _dgvRetPri.CurrentCell.RowIndex;
+        int i_Col = _dgvRetPri.CurrentCell.ColumnIndex;
+        if (i_Col == 17)
+            _dgvRetPri.CurrentCell = _dgvRetPri[i_Col - 1, i_Row];
+        _cbSpeGrp.Items.Add(s_Grp);
     }
 
     /// <summary>
@@ -100,25 +99,23 @@ public partial class RPS_Wnd : Form
     /// </summary>
     public void GrpLisBox_OptTTNone()
     {
-        int num1 = 0;
+        int iN_None = 0;
         int count = _cbSpeGrp.Items.Count;
         for (int index = 0; index < count; ++index)
         {
             if (_cbSpeGrp.Items[index].ToString() == "_None")
-                ++num1;
+                ++iN_None;
         }
-        if (num1 != 0)
+        if (iN_None != 0)
             return;
-        _cbSpeGrp.Items.Add((object)"_None");
+        _cbSpeGrp.Items.Add("_None");
     }
 
     public void GrpCmbBox_Selected()
     {
-        string str = (string)null;
         if (_cbGrpNam.Items.Count <= 0)
             return;
-        str = _cbGrpNam.Text.ToString();
-        GrpGrid_Load(str);
+        GrpGrid_Load(_cbGrpNam.Text);
     }
 
     public RPS_Wnd()
@@ -127,7 +124,7 @@ public partial class RPS_Wnd : Form
         this.Init();
     }
 
-    protected override void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
+    protected override void Dispose(bool disposing)
     {
         if (disposing)
         {
@@ -141,9 +138,6 @@ public partial class RPS_Wnd : Form
     {
         DataGridViewCellStyle columnHeadersDefaultCellStyle = new DataGridViewCellStyle();
         DataGridViewCellStyle defaultCellStyle1 = new DataGridViewCellStyle();
-        DataGridViewColumn[] dataGridViewColumnArray = (DataGridViewColumn[])null;
-        ToolStripItem[] toolStripItemArray1 = (ToolStripItem[])null;
-        ToolStripItem[] toolStripItemArray2 = (ToolStripItem[])null;
         DataGridViewCellStyle gridViewCellStyle1 = new DataGridViewCellStyle();
         DataGridViewCellStyle gridViewCellStyle2 = new DataGridViewCellStyle();
         DataGridViewCellStyle gridViewCellStyle3 = new DataGridViewCellStyle();
@@ -178,14 +172,7 @@ public partial class RPS_Wnd : Form
         columnHeadersDefaultCellStyle.WrapMode = DataGridViewTriState.True;
         this._dgSpecies.ColumnHeadersDefaultCellStyle = columnHeadersDefaultCellStyle;
         this._dgSpecies.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize;
-        DataGridViewColumnCollection columns = this._dgSpecies.Columns;
-        dataGridViewColumnArray = new DataGridViewColumn[5];
-        dataGridViewColumnArray[0] = (DataGridViewColumn)this.Species;
-        dataGridViewColumnArray[1] = (DataGridViewColumn)this.MinDia;
-        dataGridViewColumnArray[2] = (DataGridViewColumn)this.MaxDia;
-        dataGridViewColumnArray[3] = (DataGridViewColumn)this.Spe_Pri;
-        dataGridViewColumnArray[4] = (DataGridViewColumn)this.GrpNam;
-        columns.AddRange(dataGridViewColumnArray);
+        this._dgSpecies.Columns.AddRange(new DataGridViewColumn[] { this.Species, this.MinDia, this.MaxDia, this.Spe_Pri, this.GrpNam });
         defaultCellStyle1.Alignment = DataGridViewContentAlignment.MiddleLeft;
         defaultCellStyle1.BackColor = SystemColors.Window;
         defaultCellStyle1.Font = new Font("Microsoft Sans Serif", 8.25f, FontStyle.Regular, GraphicsUnit.Point, (byte)0);
@@ -222,23 +209,13 @@ public partial class RPS_Wnd : Form
         this._cbGrpNam.Size = new Size(126, 21);
         this._cbGrpNam.TabIndex = 34;
         this._cbGrpNam.SelectedIndexChanged += new EventHandler(this._cbGrpNam_SelectedIndexChanged);
-        ToolStripItemCollection items = this._msFile.Items;
-        toolStripItemArray1 = new ToolStripItem[1];
-        toolStripItemArray1[0] = (ToolStripItem)this.fileToolStripMenuItem;
-        items.AddRange(toolStripItemArray1);
+        this._msFile.Items.AddRange(new ToolStripItem[] { this.fileToolStripMenuItem });
         this._msFile.Location = new Point(0, 0);
         this._msFile.Name = "_msFile";
         this._msFile.Size = new Size(436, 24);
         this._msFile.TabIndex = 35;
         this._msFile.Text = "menuStrip1";
-        ToolStripItemCollection dropDownItems = this.fileToolStripMenuItem.DropDownItems;
-        toolStripItemArray2 = new ToolStripItem[5];
-        toolStripItemArray2[0] = (ToolStripItem)this.newGroupToolStripMenuItem;
-        toolStripItemArray2[1] = (ToolStripItem)this.duplicateGroupToolStripMenuItem;
-        toolStripItemArray2[2] = (ToolStripItem)this.saveGroupToolStripMenuItem;
-        toolStripItemArray2[3] = (ToolStripItem)this.saveGroupAsToolStripMenuItem;
-        toolStripItemArray2[4] = (ToolStripItem)this.deleteGroupToolStripMenuItem;
-        dropDownItems.AddRange(toolStripItemArray2);
+        this.fileToolStripMenuItem.DropDownItems.AddRange(new ToolStripItem[] { this.newGroupToolStripMenuItem, this.duplicateGroupToolStripMenuItem, this.saveGroupToolStripMenuItem, this.saveGroupAsToolStripMenuItem, this.deleteGroupToolStripMenuItem });
         this.fileToolStripMenuItem.Name = "fileToolStripMenuItem";
         this.fileToolStripMenuItem.Size = new Size(35, 20);
         this.fileToolStripMenuItem.Text = "File";
@@ -278,8 +255,7 @@ public partial class RPS_Wnd : Form
         this.label2.Size = new Size(264, 13);
         this.label2.TabIndex = 37;
         this.label2.Text = "Click  File>Save Group to apply the changes.";
-        Color color1 = Color.FromArgb(255, 255, 192);
-        gridViewCellStyle2.BackColor = color1;
+        gridViewCellStyle2.BackColor = Color.FromArgb(255, 255, 192);
         this.Species.DefaultCellStyle = gridViewCellStyle2;
         this.Species.HeaderText = "Species";
         this.Species.MaxDropDownItems = 75;
@@ -288,22 +264,19 @@ public partial class RPS_Wnd : Form
         this.Species.SortMode = DataGridViewColumnSortMode.Automatic;
         this.Species.Width = 70;
         gridViewCellStyle1.Alignment = DataGridViewContentAlignment.MiddleCenter;
-        Color color2 = Color.FromArgb(255, 255, 192);
-        gridViewCellStyle1.BackColor = color2;
+        gridViewCellStyle1.BackColor = Color.FromArgb(255, 255, 192);
         this.MinDia.DefaultCellStyle = gridViewCellStyle1;
         this.MinDia.HeaderText = "Min Dia >=";
         this.MinDia.Name = "MinDia";
         this.MinDia.ToolTipText = "Set the minimum diamter - inch";
         this.MinDia.Width = 50;
         gridViewCellStyle3.Alignment = DataGridViewContentAlignment.MiddleCenter;
-        Color color3 = Color.FromArgb(255, 255, 192);
-        gridViewCellStyle3.BackColor = color3;
+        gridViewCellStyle3.BackColor = Color.FromArgb(255, 255, 192);
         this.MaxDia.DefaultCellStyle = gridViewCellStyle3;
         this.MaxDia.HeaderText = "Max Dia <";
         this.MaxDia.Name = "MaxDia";
         this.MaxDia.Width = 50;
-        Color color4 = Color.FromArgb(255, 255, 192);
-        gridViewCellStyle4.BackColor = color4;
+        gridViewCellStyle4.BackColor = Color.FromArgb(255, 255, 192);
         this.Spe_Pri.DefaultCellStyle = gridViewCellStyle4;
         this.Spe_Pri.HeaderText = "Ret. Priority";
         this.Spe_Pri.MaxDropDownItems = 12;
@@ -317,12 +290,12 @@ public partial class RPS_Wnd : Form
         this.AutoScaleDimensions = new SizeF(6f, 13f);
         this.AutoScaleMode = AutoScaleMode.Font;
         this.ClientSize = new Size(436, 454);
-        this.Controls.Add((Control)this.label2);
-        this.Controls.Add((Control)this.label1);
-        this.Controls.Add((Control)this._cbGrpNam);
-        this.Controls.Add((Control)this.label16);
-        this.Controls.Add((Control)this._dgSpecies);
-        this.Controls.Add((Control)this._msFile);
+        this.Controls.Add(this.label2);
+        this.Controls.Add(this.label1);
+        this.Controls.Add(this._cbGrpNam);
+        this.Controls.Add(this.label16);
+        this.Controls.Add(this._dgSpecies);
+        this.Controls.Add(this._msFile);
         this.MainMenuStrip = this._msFile;
         this.Name = "RPS_Wnd";
         this.Text = "FuelCalc - Species Group ";
@@ -345,21 +318,19 @@ public partial class RPS_Wnd : Form
 
     public void _btGrpGridSave_Click(object sender, EventArgs e)
     {
-        string str = (string)null;
-        str = _cbGrpNam.Text.ToString();
+        string str = _cbGrpNam.Text;
         if (str == "")
         {
-            int num1 = (int)MessageBox.Show("Please enter a Group Name");
+            MessageBox.Show("Please enter a Group Name");
         }
         else
         {
             GrpGrid_Save(str);
             // A name already in either list is not added again.
-            int num2 = _cbGrpNam.FindStringExact(str);
-            if (num2 < 0)
-                _cbGrpNam.Items.Add((object)str);
-            if (!_cbSpeGrp.Items.Contains((object)str))
-                _cbSpeGrp.Items.Add((object)str);
+            if (_cbGrpNam.FindStringExact(str) < 0)
+                _cbGrpNam.Items.Add(str);
+            if (!_cbSpeGrp.Items.Contains(str))
+                _cbSpeGrp.Items.Add(str);
         }
     }
 
@@ -402,11 +373,9 @@ public partial class RPS_Wnd : Form
 
     public void saveGroupToolStripMenuItem_Click(object sender, EventArgs e)
     {
-        string str = (string)null;
         // With a DropDownList combo this is the selected group name, or empty when nothing is
         // selected.
-        str = _cbGrpNam.Text.ToString();
-        GrpGrid_Save(str);
+        GrpGrid_Save(_cbGrpNam.Text);
     }
 
     public void saveGroupAsToolStripMenuItem_Click(object sender, EventArgs e)
@@ -421,10 +390,8 @@ public partial class RPS_Wnd : Form
 
     public void _cbGrpNam_SelectedIndexChanged(object sender, EventArgs e)
     {
-        string str = (string)null;
         // Reloads the grid with the rows of the newly selected group.
-        str = _cbGrpNam.SelectedItem.ToString();
-        GrpGrid_Load(str);
+        GrpGrid_Load(_cbGrpNam.SelectedItem.ToString());
     }
 
     public void _dgSpecies_KeyDown(object sender, KeyEventArgs e)
