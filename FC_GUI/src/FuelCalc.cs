@@ -28,12 +28,12 @@ public unsafe struct FcTree
 public unsafe partial struct FuelCalc
 {
     // --- loads, per component (Module1.iL_*) ---
-    public fixed float fr_Pre[19];
-    public fixed float fr_ThinSlash[19];
-    public fixed float fr_PrunSlash[19];
-    public fixed float fr_ToPile[19];
-    public fixed float fr_Consumed[19];
-    public fixed float fr_Post[19];
+    public fixed float fr_Pre[Module1.N_LOAD];
+    public fixed float fr_ThinSlash[Module1.N_LOAD];
+    public fixed float fr_PrunSlash[Module1.N_LOAD];
+    public fixed float fr_ToPile[Module1.N_LOAD];
+    public fixed float fr_Consumed[Module1.N_LOAD];
+    public fixed float fr_Post[Module1.N_LOAD];
     public float f_PrePile, f_PileTotal, f_PileBurned, f_PilePostTotal;
 
     // --- trees ---

@@ -9,8 +9,8 @@ using System.Windows.Forms.DataVisualization.Charting;
 /// </summary>
 public unsafe partial struct FuelCalc
 {
-    public fixed float fr_EmiFla[7];    // flaming, lb/acre
-    public fixed float fr_EmiSmo[7];    // smoldering, lb/acre
+    public fixed float fr_EmiFla[Module1.N_EMIS];    // flaming, lb/acre
+    public fixed float fr_EmiSmo[Module1.N_EMIS];    // smoldering, lb/acre
     // Series, one sample per 0.25 min: pollutant j at [j * 1000 + i] (lb/acre), fire intensity
     // at [7 * 1000 + i] (Btu/ft2/min); a negative PM2.5 ends the data.
     public int iN_Emis;

@@ -85,7 +85,7 @@ public unsafe class FireAndEmissionsTests
         float f_Sum = 0;
         for (int i = 0; i < n - 1; i++) f_Sum += FC->fr_EmiSer[i];
         Assert.Equal(463.3f, f_Sum, 0);
-        Assert.True(n <= 1000 && FC->fr_EmiSer[n - 1] == -1);
+        Assert.True(n <= Module1.N_EMISER && FC->fr_EmiSer[n - 1] == -1);
         Assert.True(FC->fr_EmiSer[0] > FC->fr_EmiSer[20] && FC->fr_EmiSer[20] > FC->fr_EmiSer[n - 2]);
         Assert.Equal(n, f.grap_emis.i_Cnt);
         Series s = f.grap_emis._chGrap_Emis.Series["PM25"];

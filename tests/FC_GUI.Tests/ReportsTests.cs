@@ -15,7 +15,7 @@ public class ReportsTests
     static Form1 Run()
     {
         Form1 f = new Form1();
-        String s_Dir = Path.Combine(Path.GetTempPath(), "i10-" + Guid.NewGuid().ToString("N"));
+        String s_Dir = Path.Combine(Path.GetTempPath(), "Reports-" + Guid.NewGuid().ToString("N"));
         Directory.CreateDirectory(s_Dir);
         f._txPrjFilNam.Text = Path.Combine(s_Dir, "Prj1.fcp");
         Assert.Equal(1, f.Plot_Open(Path.Combine(f.s_UserFolder, "SamplePlots.csv"), "STD"));

@@ -136,7 +136,7 @@ public unsafe class SimulationTests
         Assert.Equal(f_Slash, FC->fr_PrunSlash[Module1.iL_Litter], 3);
         float f_ToPile = 0.5f * 2f + 0.4f * FC->fr_PrunSlash[Module1.iL_Litter];
         Assert.Equal(f_ToPile, FC->fr_ToPile[Module1.iL_Litter], 4);
-        Assert.Equal(2f + FC->fr_PrunSlash[0] - f_ToPile, FC->fr_Post[0], 4);
+        Assert.Equal(2f + FC->fr_PrunSlash[Module1.iL_Litter] - f_ToPile, FC->fr_Post[Module1.iL_Litter], 4);
         float f_Tot = 3f;
         for (int c = 0; c < Module1.N_LOAD; c++) f_Tot += FC->fr_ToPile[c];
         Assert.Equal(f_Tot, FC->f_PileTotal, 4);
