@@ -166,7 +166,6 @@ End Class
         Dim newClsFM As New clsFuelModel
         Dim OK As Boolean
         Dim wasSuccessful As Boolean
-        Dim f1, f2 As Object
         If FMfileIsLoaded(fname) Then
             LoadFuelModel = True
             Exit Function
@@ -180,16 +179,10 @@ End Class
                 ' leaves it True, even for a file with zero models.
                 Do While FetchNextFM(newClsFM, wasSuccessful)
                     UniqueIDStr = newClsFM.fuelModelID
-                    ' MemberIsPresent takes an Object ByRef, so the key goes through f1 and f2 and
-                    ' is copied back.
-                    f1 = UniqueIDStr
-                    OK = newFmColl.MemberIsPresent(f1)
-                    UniqueIDStr = f1
-                    f2 = UniqueIDStr
+                    OK = newFmColl.MemberIsPresent(UniqueIDStr)
                     ' The ID is checked against this file and the existing collection; any
                     ' duplicate rejects the whole file, and nothing from it is merged.
-                    OK = OK Or fmColl.MemberIsPresent(f2)
-                    UniqueIDStr = f2
+                    OK = OK Or fmColl.MemberIsPresent(UniqueIDStr)
                     If OK Then
                         wasSuccessful = False
                         errStr = "Duplicate fuel model: number(" & newClsFM.fuelModelID & ") code(" & newClsFM.fuelModelCode & ")" & vbCrLf & vbCrLf & currFileName & " contains a fuel model at line " & lineNum & " which was previously loaded."
@@ -240,7 +233,7 @@ End Class
         If idx < LBound(fmFNames) Or idx > UBound(fmFNames) Then
             FMfileNames = ""
         Else
-            FMfileNames = CType(fmFNames(idx), String)
+            FMfileNames = fmFNames(idx)
         End If
     End Function
 
@@ -284,7 +277,7 @@ End Class
             ' the collection
             '
             For i = LBound(fmFNames) To UBound(fmFNames)
-                If fname = CType(fmFNames(i), String) Then
+                If fname = fmFNames(i) Then
                     FMfileIsLoaded = True
                     Exit Function
                 End If
@@ -468,9 +461,9 @@ Bad_Value:
         Dim i As Short
         Dim currStr As String
         Dim aStr As String
-        Dim lastCharBlank As Boolean
+        Dim lastCharNonBlank As Boolean
         aStr = ""
-        lastCharBlank = False
+        lastCharNonBlank = False
         ' Runs of spaces and tabs collapse to one space, and leading blanks are dropped because
         ' the flag starts False: "  a<tab><tab> b " becomes "a b", so Split on one space yields no
         ' empty fields. The flag is True after a non-blank character.
@@ -478,9 +471,9 @@ Bad_Value:
             currStr = Mid(pStr, i, 1)
             If Not (currStr = vbTab Or currStr = " ") Then
                 aStr = aStr & currStr
-                lastCharBlank = True
-            ElseIf lastCharBlank = True Then
-                lastCharBlank = False
+                lastCharNonBlank = True
+            ElseIf lastCharNonBlank = True Then
+                lastCharNonBlank = False
                 aStr = aStr & " "
             End If
         Next i

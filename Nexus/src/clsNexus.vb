@@ -34,7 +34,7 @@ Imports System.Runtime.InteropServices
         ins = inputs
         CalculateNexusOutputs = New clsNexusOutputs
         If myFuelModels Is Nothing Then
-            CalculateNexusOutputs.ErrorNumber = "1000"
+            CalculateNexusOutputs.ErrorNumber = 1000
             CalculateNexusOutputs.ErrorDescription = "Cannot run Nexus calcs.  You need to provide the fuel models first."
             Exit Function
         End If
@@ -53,7 +53,7 @@ Imports System.Runtime.InteropServices
             Exit Function
         End If
         ' VegType 3 runs only the low set, and High keeps the defaults of a new temp set.
-        If ins.VegType = 3 Then
+        If ins.VegType = NO_CANOPY Then
             High = New clsNexusTempSet
         Else
             High = Me.CalculateROS(ins.HighInputs)
@@ -63,7 +63,7 @@ Imports System.Runtime.InteropServices
         Exit Function
 err_handler:
         CalculateNexusOutputs = New clsNexusOutputs
-        CalculateNexusOutputs.ErrorNumber = "4000"
+        CalculateNexusOutputs.ErrorNumber = 4000
         CalculateNexusOutputs.ErrorDescription = "Program crashed: #" & Err.Number & " " & Err.Description
         Err.Clear()
         success = False
@@ -278,16 +278,16 @@ err_handler:
         QigLiveHerb = 250.0 + 11.16 * ins.LiveHerbMC
 
         '--- net (mineral free) loads and their weighted totals
-        NetLoadDeadHerb = fm.loadDeadHerb * 0.9445
-        NetLoadDead1Hr = fm.load1Hr * 0.9445
-        NetLoadDead10Hr = fm.load10Hr * 0.9445
-        NetLoadDead100Hr = fm.load100Hr * 0.9445
+        NetLoadDeadHerb = fm.loadDeadHerb * (1 - St)
+        NetLoadDead1Hr = fm.load1Hr * (1 - St)
+        NetLoadDead10Hr = fm.load10Hr * (1 - St)
+        NetLoadDead100Hr = fm.load100Hr * (1 - St)
         WeightedNetLoadDead = FindWnDead(NetLoadDeadHerb, WeightingFactorDeadHerb, _
                                          NetLoadDead1Hr, WeightingFactorDead1Hour, _
                                          NetLoadDead10Hr, WeightingFactorDead10Hour, _
                                          NetLoadDead100Hr, WeightingFactorDead100Hour, fm)
-        NetLoadLiveWoody = fm.loadLiveWoody * 0.9445
-        NetLoadLiveHerb = fm.loadLiveHerb * 0.9445
+        NetLoadLiveWoody = fm.loadLiveWoody * (1 - St)
+        NetLoadLiveHerb = fm.loadLiveHerb * (1 - St)
         WeightedNetLoadLive = FindWnLive(NetLoadLiveWoody, WeightingFactorLiveWoody, NetLoadLiveHerb, WeightingFactorLiveHerb, fm)
         NetLoadTotal = NetLoadDeadHerb + NetLoadDead1Hr + NetLoadDead10Hr + NetLoadDead100Hr + (NetLoadLiveWoody + NetLoadLiveHerb)
 
@@ -356,16 +356,16 @@ err_handler:
 
         ' The high set in conifer gets a fixed 3.34 multiplier on its no-wind rate and a fixed 0.4
         ' wind reduction. The crowning and cessation indexes repeat both values.
-        If inp.LowOrHigh = 1 AndAlso ins.VegType = 2 Then
+        If inp.LowOrHigh = HIGH_MODEL AndAlso ins.VegType = CONIFER Then
             ROSnwns *= 3.34
         End If
 
         '--- slope and wind factors
         SlopeFactor = 5.275 * PackingRatio ^ -0.3 * (ins.PercentSlope / 100) ^ 2
-        If inp.LowOrHigh = 0 Then
+        If inp.LowOrHigh = LOW_MODEL Then
             WindFactor = WindC * (88 * inp.WindReductionFactor * ins.OpenWindSpeed) ^ WindB * RelativePackingRatio ^ -WindE
         Else
-            WindFactor = WindC * (88 * IIf(ins.VegType = 2, 0.4, inp.WindReductionFactor) * ins.OpenWindSpeed) ^ WindB * RelativePackingRatio ^ -WindE
+            WindFactor = WindC * (88 * IIf(ins.VegType = CONIFER, 0.4, inp.WindReductionFactor) * ins.OpenWindSpeed) ^ WindB * RelativePackingRatio ^ -WindE
         End If
         WindLimitIntensity = ReactionIntensity * 0.9
         ' WindFactor is capped at the value it would have at a wind of 0.9·ReactionIntensity
@@ -412,7 +412,6 @@ err_handler:
         Dim DHaFraction As Double
         If fm.fuelModelType <> "dynamic" Then
             fm.loadDeadHerb = 0
-            fm.loadLiveHerb = fm.loadLiveHerb
             Exit Sub
         End If
         ' Dynamic Fuel Model
@@ -435,10 +434,10 @@ err_handler:
         If myInitiation = -1 Then
 
             '--- calc initiation
-            If ins.VegType = 2 Then
+            If ins.VegType = CONIFER Then
                 myInitiation = ((ins.CanopyBaseHeight / 3.281 * (460 + 25.9 * ins.ConiferFoliarMC) * Se) ^ 1.5)
             Else
-                If ins.VegType = 1 Then
+                If ins.VegType = SHRUB Then
                     myInitiation = (ins.ShrubTransFlameLength / 3.281 / 0.0775) ^ (1 / 0.46)
                 Else
                     myInitiation = 0
@@ -452,11 +451,11 @@ err_handler:
             ins.CanopyBaseHeight = 0
             ins.ConiferFoliarMC = 0
             ins.ShrubTransFlameLength = 0
-            If ins.VegType = 2 Then
+            If ins.VegType = CONIFER Then
                 '--- Input (userchosen) InitFire
                 ins.ConiferFoliarMC = 100
                 ins.CanopyBaseHeight = (myInitiation ^ (2 / 3) / Se / (460 + 25.9 * ins.ConiferFoliarMC)) * 3.281
-            ElseIf ins.VegType = 1 Then      ' Shrub
+            ElseIf ins.VegType = SHRUB Then
                 '--- Input (userchosen) InitFire from prev. Calc'd shrub flame length
                 ins.ShrubTransFlameLength = ((myInitiation ^ 0.46) * 0.0775) * 3.281
             End If
@@ -469,7 +468,7 @@ err_handler:
         '--- Heat Per Unit Area highConifer
         '(allow missing value to be sent -- to force calculation)
         myHPAHighConifer = ins.HPAHighConifer
-        If ins.VegType <> 2 Then Exit Sub
+        If ins.VegType <> CONIFER Then Exit Sub
 
         ' −1 means "calculate" from the crown fuel load. When HPA is entered instead, HCrown is
         ' forced to 7745 and the load is back-solved. For example, a load of 1 gives 0.045914·7745
@@ -530,7 +529,7 @@ err_handler:
             TorchingIndex = (u.max(TorchRootPlus, TorchRootMinus, 0) / (Low.C * (Low.PackingRatio / Low.Bopt) ^ -Low.E)) ^ (1 / Low.B) / (ins.LowInputs.WindReductionFactor * 88)
         End If
 
-        If ins.VegType <> 3 Then
+        If ins.VegType <> NO_CANOPY Then
             '--- crowning index
             If ins.CanopyBulkDensity = 0 Then
                 ' A zero bulk density would make 3/CBD divide by zero. 999 makes the test High.ROS
@@ -543,19 +542,19 @@ err_handler:
             ' rearranges ROS = ROSnwns·(1 + φ) using the formula for ROSnwns. The 3.34 factor for
             ' VegType 2 must match the one applied to High in CalculateROS, or the index will not
             ' invert the same rate.
-            PhiActive = RActive * 3.281 * High.BulkDensity * High.EQig / (High.ReactionIntensity * High.pfr * ins.HighInputs.MultiplierROS * IIf(ins.VegType = 2, 3.34, 1)) - 1
+            PhiActive = RActive * 3.281 * High.BulkDensity * High.EQig / (High.ReactionIntensity * High.pfr * ins.HighInputs.MultiplierROS * IIf(ins.VegType = CONIFER, 3.34, 1)) - 1
             ActiveRootPlus = GetWF(1, COScalc, SINcalc, High.SlopeFactor, PhiActive)
             ActiveRootMinus = GetWF(2, COScalc, SINcalc, High.SlopeFactor, PhiActive)
             ' The 0.4 reduction factor for VegType 2 must stay the same as the one used for High's
             ' wind factor in CalculateROS.
-            CrowningIndex = (u.max(ActiveRootPlus, ActiveRootMinus, 0) / (High.C * (High.PackingRatio / High.Bopt) ^ -High.E)) ^ (1 / High.B) / (IIf(ins.VegType = 2, 0.4, ins.HighInputs.WindReductionFactor) * 88)
+            CrowningIndex = (u.max(ActiveRootPlus, ActiveRootMinus, 0) / (High.C * (High.PackingRatio / High.Bopt) ^ -High.E)) ^ (1 / High.B) / (IIf(ins.VegType = CONIFER, 0.4, ins.HighInputs.WindReductionFactor) * 88)
 
             '--- critical surface ROS and crown fire cessation
             CriticalSurfaceROS = myInitiation / 3.4591 / Low.HPA * 18.2881
-            PhiCessation = CriticalSurfaceROS * 3.281 * High.BulkDensity * High.EQig / (High.ReactionIntensity * High.pfr * (ins.HighInputs.MultiplierROS * IIf(ins.VegType = 2, 3.34, 1))) - 1
+            PhiCessation = CriticalSurfaceROS * 3.281 * High.BulkDensity * High.EQig / (High.ReactionIntensity * High.pfr * (ins.HighInputs.MultiplierROS * IIf(ins.VegType = CONIFER, 3.34, 1))) - 1
             CessationRootPlus = GetWF(1, COScalc, SINcalc, High.SlopeFactor, PhiCessation)
             CessationRootMinus = GetWF(2, COScalc, SINcalc, High.SlopeFactor, PhiCessation)
-            OCessation = (u.max(CessationRootPlus, CessationRootMinus, 0) / (High.C * (High.PackingRatio / High.Bopt) ^ -High.E)) ^ (1 / High.B) / (IIf(ins.VegType = 2, 0.4, ins.HighInputs.WindReductionFactor) * 88)
+            OCessation = (u.max(CessationRootPlus, CessationRootMinus, 0) / (High.C * (High.PackingRatio / High.Bopt) ^ -High.E)) ^ (1 / High.B) / (IIf(ins.VegType = CONIFER, 0.4, ins.HighInputs.WindReductionFactor) * 88)
             ' Cessation is ignored when PhiCessation < 0, and the surfacing index is never below
             ' the crowning index.
             SurfacingIndex = u.max(IIf((PhiCessation < 0), 0, OCessation), CrowningIndex)
@@ -578,7 +577,7 @@ err_handler:
             End If
             If TransitionFunction > 1 Then TransitionFunction = 1
             If TransitionFunction < 0 Then TransitionFunction = 0
-            If ins.VegType = 3 Then TransitionFunction = 0
+            If ins.VegType = NO_CANOPY Then TransitionFunction = 0
         End If
 
         results = New clsNexusOutputs
@@ -586,13 +585,13 @@ err_handler:
         ' overrides the transition value. Otherwise 0 gives 1, 1 gives 4, and anything between
         ' gives 2.
         If Low.ROS <= CriticalSurfaceROS And High.ROS > RActive Then
-            results.FireType = 3
+            results.FireType = CONDITIONAL_CROWN_FIRE
         ElseIf TransitionFunction = 0 Then
-            results.FireType = 1
+            results.FireType = SURFACE_FIRE
         ElseIf TransitionFunction = 1 Then
-            results.FireType = 4
+            results.FireType = ACTIVE_CROWN_FIRE
         Else
-            results.FireType = 2
+            results.FireType = PASSIVE_CROWN_FIRE
         End If
         results.TransitionFunction = TransitionFunction
 
@@ -604,7 +603,7 @@ err_handler:
         results.High.RateOfSpread = High.ROS * 2.9826
 
         '--- heat per unit area
-        If ins.VegType = 2 Then
+        If ins.VegType = CONIFER Then
             ' Conifer crown HPA is replaced after High.ROS was computed but before the HPA
             ' blending and the intensity outputs.
             High.HPA = myHPAHighConifer
@@ -627,7 +626,7 @@ err_handler:
         End If
 
         '--- flame length
-        If ins.VegType = 2 Then
+        If ins.VegType = CONIFER Then
             results.Low.FlameLength = ByramsEquation(Low.FirelineIntensity)
             results.High.FlameLength = ThomasEquation(High.FirelineIntensity)
             ' Conifer blends the two flame-length equations by the transition value, both applied
@@ -648,7 +647,7 @@ err_handler:
         results.SurfacingIndex = SurfacingIndex
 
         '--- crown fire outputs
-        If ins.VegType <> 3 Then
+        If ins.VegType <> NO_CANOPY Then
             results.CrownFirelineIntensity = myInitiation / 3.459
             results.CrownFlameLength = 0.0775 * myInitiation ^ 0.46 * 3.281
             results.CrownCriticalSurfaceROS = CriticalSurfaceROS * 2.9826
@@ -698,11 +697,11 @@ err_handler:
     Private Function InputsAreValid(ByRef outs As clsNexusOutputs) As Boolean
         '--- validate the general (non ComboFlag (low/hi) specific) inputs
         InputsAreValid = False
-        If ins.VegType < 1 Or ins.VegType > 3 Then
+        If ins.VegType < SHRUB Or ins.VegType > NO_CANOPY Then
             outs.ErrorNumber = 2001
             outs.ErrorDescription = "Invalid VegType: " & ins.VegType
         ElseIf Not Me.InputSetIsValid(ins.LowInputs, outs) Then
-        ElseIf ins.VegType <> 3 AndAlso Not Me.InputSetIsValid(ins.HighInputs, outs) Then
+        ElseIf ins.VegType <> NO_CANOPY AndAlso Not Me.InputSetIsValid(ins.HighInputs, outs) Then
         ElseIf ins.CanopyBulkDensity < 0 Then
             outs.ErrorNumber = 2002
             outs.ErrorDescription = "Invalid Canopy Bulk Density: " & ins.CanopyBulkDensity
@@ -751,12 +750,12 @@ err_handler:
     Private Function InputSetIsValid(ByRef inp As clsNexusInputSet, ByRef outs As clsNexusOutputs) As Boolean
         '--- validate the ComboFlag (low/high) specific inputs
         InputSetIsValid = False
-        If inp.LowOrHigh < 0 Or inp.LowOrHigh > 1 Then
+        If inp.LowOrHigh < LOW_MODEL Or inp.LowOrHigh > HIGH_MODEL Then
             outs.ErrorNumber = 3001
             outs.ErrorDescription = "Invalid Low/High flag: " & inp.LowOrHigh
         Else
             Dim lowHighWord As String
-            lowHighWord = IIf(inp.LowOrHigh = 0, "LOW: ", "HIGH: ")
+            lowHighWord = IIf(inp.LowOrHigh = LOW_MODEL, "LOW: ", "HIGH: ")
             If Not myFuelModels.MemberIsPresent(CStr(inp.fuelModelID)) Then
                 outs.ErrorNumber = 3002
                 outs.ErrorDescription = lowHighWord & "Fuel model #" & inp.fuelModelID & " is missing from the Fuel Models collection."

@@ -35,10 +35,8 @@ Public Class clsUtility
 	End Function
 	
 	Public Function FileExists(ByRef fileName As String) As Boolean
-		Dim vbNormal As Short
 		Dim retVal As Boolean
 		retVal = False
-		vbNormal = 0
 		' Dir returns "" when nothing matches. With attribute 0, directories and hidden files give
 		' False. A wildcard name gives True if any file matches.
 		If Dir(fileName, vbNormal) <> "" Then
