@@ -21,14 +21,14 @@ public static unsafe partial class Module1
     {
         l_EqRows.Clear();
         d_EqCoef.Clear();
-        string s_FN = Path.Combine(s_Folder, "EqTable.csv");
+        string s_FN = Path.Combine(s_Folder, EqTbl.s_EqTable);
         if (File.Exists(s_FN))
             foreach (string s in File.ReadAllLines(s_FN))
             {
                 string[] r = s.Split(',');
                 if (r.Length >= 14 && r[0] != "Num") l_EqRows.Add(r);
             }
-        s_FN = Path.Combine(s_Folder, "EqCoef.csv");
+        s_FN = Path.Combine(s_Folder, EqTbl.s_EqCoef);
         if (File.Exists(s_FN))
             foreach (string s in File.ReadAllLines(s_FN))
             {

@@ -163,7 +163,7 @@ public static unsafe partial class Module1
     /// </summary>
     public static int SMSt_Init()
     {
-        string s_FN = Path.Combine(s_UserFolder, "EqTable.csv");
+        string s_FN = Path.Combine(s_UserFolder, EqTbl.s_EqTable);
         rps_Wnd.Species.Items.Clear();
         if (File.Exists(s_FN))
         {
