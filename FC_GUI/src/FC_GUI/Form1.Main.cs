@@ -442,8 +442,8 @@ namespace FC_GUI
 
         /// <summary>
         /// Frees any previous plot file type buffer and allocates a new one of 8 bytes through
-        /// Module1.CharBuf_New. This keeps repeated calls from leaking the old buffer. Always returns
-        /// 1.
+        /// Module1.CharBuf_New. This keeps repeated calls from leaking the old buffer. Always
+        /// returns 1.
         /// </summary>
         unsafe public int Plot_Buffer_Setup()
         {
